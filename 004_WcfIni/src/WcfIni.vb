@@ -17,7 +17,7 @@ Public Class WcfIni
     End Sub
 
     Private Sub btnLoad_Click(sender As Object, e As EventArgs) Handles btnLoad.Click
-
+        UC_CodsSeting1.LoadIni()
     End Sub
 
     Private Sub BtnClose_Click(sender As Object, e As EventArgs) Handles BtnClose.Click
