@@ -51,7 +51,7 @@ Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
         RaiseEvent ValueChanged(FieldName, value)
     End Sub
 
-Public Property BranchCode() As InfoBase
+Public Property no1() As InfoBase
     Get
         Return Me._No1
     End Get
@@ -60,7 +60,7 @@ Public Property BranchCode() As InfoBase
     End Set
 End Property
 
-Public Property YearMonth() As InfoBase
+Public Property ny() As InfoBase
     Get
         Return Me._ny
     End Get
@@ -69,7 +69,7 @@ Public Property YearMonth() As InfoBase
     End Set
 End Property
 
-Public Property SerialNo() As InfoBase
+Public Property sx() As InfoBase
     Get
         Return Me._sx
     End Get
@@ -87,7 +87,7 @@ Public Property id() As InfoBase
     End Set
 End Property
 
-Public Property ItemName() As InfoBase
+Public Property mc() As InfoBase
     Get
         Return Me._mc
     End Get
@@ -96,7 +96,7 @@ Public Property ItemName() As InfoBase
     End Set
 End Property
 
-Public Property Category() As InfoBase
+Public Property xz() As InfoBase
     Get
         Return Me._xz
     End Get
@@ -105,7 +105,7 @@ Public Property Category() As InfoBase
     End Set
 End Property
 
-Public Property RemainingAmount() As InfoBase
+Public Property syje() As InfoBase
     Get
         Return Me._syje
     End Get
@@ -114,7 +114,7 @@ Public Property RemainingAmount() As InfoBase
     End Set
 End Property
 
-Public Property DifferenceAmount() As InfoBase
+Public Property bcje() As InfoBase
     Get
         Return Me._bcje
     End Get
@@ -141,7 +141,7 @@ Public Property ctime() As InfoBase
     End Set
 End Property
 
-Public Property Handler() As InfoBase
+Public Property blr() As InfoBase
     Get
         Return Me._blr
     End Get
@@ -150,7 +150,7 @@ Public Property Handler() As InfoBase
     End Set
 End Property
 
-Public Property OperatorName() As InfoBase
+Public Property czy() As InfoBase
     Get
         Return Me._czy
     End Get
@@ -159,7 +159,7 @@ Public Property OperatorName() As InfoBase
     End Set
 End Property
 
-Public Property TimesUsed() As InfoBase
+Public Property cs() As InfoBase
     Get
         Return Me._cs
     End Get
@@ -440,9 +440,8 @@ End Sub
             For Each dCol In dRow.Table.Columns
                 Dim oInfo As InfoBase
                 ' A column is copied only when a property's name equals the column name
-                ' lowercased. GetProperty matches case-sensitively, so columns such as ny or sx
-                ' are skipped because no property carries those names. The value is then read by
-                ' the InfoBase field name, not by the column name.
+                ' lowercased. The value is then read by the InfoBase field name, not by the
+                ' column name.
                 Dim pInfo As Reflection.PropertyInfo = Me.GetType.GetProperty(LCase(dCol.ColumnName))
                 If pInfo Is Nothing = False Then
                     oInfo = pInfo.GetValue(Me, Nothing)

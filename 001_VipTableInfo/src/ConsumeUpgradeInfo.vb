@@ -104,7 +104,7 @@ Public Class ConsumeUpgradeInfo
     ''' <summary>
     ''' 升级所需的消费总额
     ''' </summary>
-    Public Property UpgradeConsumeTotal() As InfoBase
+    Public Property xfze() As InfoBase
         Get
             Return _xfze
         End Get
@@ -116,7 +116,7 @@ Public Class ConsumeUpgradeInfo
     ''' <summary>
     ''' 所升级的到的会员类型标识(业务
     ''' </summary>
-    Public Property MemberTypeFlag() As InfoBase
+    Public Property ywbz() As InfoBase
         Get
             Return _ywbz
         End Get

@@ -100,7 +100,7 @@
 
         End Set
     End Property
-    Public Property UpgradeStoredValue() As InfoBase
+    Public Property czze() As InfoBase
         Get
 
             Return _czze
@@ -111,7 +111,7 @@
 
         End Set
     End Property
-    Public Property UpgradeMemberType() As InfoBase
+    Public Property ywbz() As InfoBase
         Get
 
             Return _ywbz

@@ -141,10 +141,10 @@ Imports System.Reflection
         End If
 
         If Not sWhereSql Is Nothing Then
-            If Not UCase(sWhere).Contains("WHERE") And sWhere <> "" Then
-                sWhere = " Where " & sWhere
+            If Not UCase(sWhereSql).Contains("WHERE") And sWhereSql <> "" Then
+                sWhere = " Where " & sWhereSql
             Else
-                sWhere = sWhere
+                sWhere = sWhereSql
             End If
 
         Else

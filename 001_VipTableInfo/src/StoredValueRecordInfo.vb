@@ -57,7 +57,7 @@ Public Class StoredValueRecordInfo
 	''' <summary>
 	''' 父级ID
 	''' </summary>
-	Public Property ParentId() As InfoBase
+	Public Property pid() As InfoBase
 		Set(ByVal Value As InfoBase)
 			_pid = Value
 		End Set
@@ -69,7 +69,7 @@ Public Class StoredValueRecordInfo
 	''' <summary>
 	''' 子级ID
 	''' </summary>
-	Public Property ChildId() As InfoBase
+	Public Property cid() As InfoBase
 		Set(ByVal Value As InfoBase)
 			_cid = Value
 		End Set
@@ -101,7 +101,7 @@ Public Class StoredValueRecordInfo
 	''' <summary>
 	''' 储值总额的透支率
 	''' </summary>
-	Public Property OverdraftRate() As InfoBase
+	Public Property tzl() As InfoBase
 		Set(ByVal Value As InfoBase)
 			_tzl = Value
 		End Set
@@ -528,7 +528,7 @@ Public Class StoredValueRecordInfo
 	End Sub
 
 	Public Function GetOnlyId() As String
-		Return "id,ChildId,indexid"
+		Return "id,cid,indexid"
 	End Function
 
 

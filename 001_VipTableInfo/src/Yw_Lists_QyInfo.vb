@@ -264,7 +264,7 @@ Public Class Yw_Lists_QyInfo
     Public Function InsertString(ByVal sOnlyidList As String, ByVal sNoInsert As String, Optional ByVal dAutoOnlyid As Boolean = True, Optional ByVal dAutoChgDate As Boolean = True) As String
         If dAutoChgDate = True Then SetDateTime()
         If dAutoOnlyid = True Then SetOnlyId()
-        Return MakeDbInsert(Me, , sOnlyidList, sNoInsert)
+        Return MakeDbInsert(Me, Nothing, sOnlyidList, sNoInsert)
 
     End Function
     Public Function InsertString(ByVal sOnlyId As String, ByVal sOnlyidList As String, ByVal sNoInsert As String, Optional ByVal dAutoOnlyid As Boolean = True, Optional ByVal dAutoChgDate As Boolean = True) As String
@@ -282,7 +282,7 @@ Public Class Yw_Lists_QyInfo
     Public Function UpdateString(ByVal sWhereFieldList As String, ByVal sNoUpDate As String, Optional ByVal dAutoOnlyid As Boolean = True, Optional ByVal dAutoChgDate As Boolean = True) As String
         If dAutoChgDate = True Then SetDateTime()
         If dAutoOnlyid = True Then SetOnlyId()
-        Return MakeDbUpdate(Me, , sWhereFieldList, sNoUpDate)
+        Return MakeDbUpdate(Me, Nothing, sWhereFieldList, sNoUpDate, Nothing)
     End Function
     Public Function DeleteString(ByVal sWhere) As String
 

@@ -45,7 +45,7 @@
 
     ''' <summary>
     ''' Matches either the property name or the field's own name, ignoring case. So "MAXCZ" finds
-    ''' MaxRecharge through its field name.
+    ''' maxcz.
     ''' </summary>
     Private Shared Function NameMatches(ByVal p As System.Reflection.PropertyInfo, ByVal oTarget As Object, ByVal sName As String) As Boolean
         If UCase(p.Name) = UCase(sName) Then
@@ -67,27 +67,27 @@
         Return Nothing
     End Function
 
-    Public Property RecordId() As InfoBase
+    Public Property id() As InfoBase
         Get
-            RecordId = _id
+            id = _id
         End Get
         Set(ByVal Value As InfoBase)
             _id = value
         End Set
     End Property
 
-    Public Property ParentId() As InfoBase
+    Public Property pid() As InfoBase
         Get
-            ParentId = _pid
+            pid = _pid
         End Get
         Set(ByVal Value As InfoBase)
             _pid = value
         End Set
     End Property
 
-    Public Property ChildId() As InfoBase
+    Public Property cid() As InfoBase
         Get
-            ChildId = _cid
+            cid = _cid
         End Get
         Set(ByVal Value As InfoBase)
             _cid = value
@@ -112,9 +112,9 @@
         End Set
     End Property
 
-    Public Property MaxRecharge() As InfoBase
+    Public Property maxcz() As InfoBase
         Get
-            MaxRecharge = _maxcz
+            maxcz = _maxcz
         End Get
         Set(ByVal Value As InfoBase)
             _maxcz = value
@@ -130,18 +130,18 @@
         End Set
     End Property
 
-    Public Property MaxSpend() As InfoBase
+    Public Property maxxf() As InfoBase
         Get
-            MaxSpend = _maxxf
+            maxxf = _maxxf
         End Get
         Set(ByVal Value As InfoBase)
             _maxxf = value
         End Set
     End Property
 
-    Public Property MinSpend() As InfoBase
+    Public Property minxf() As InfoBase
         Get
-            MinSpend = _minxf
+            minxf = _minxf
         End Get
         Set(ByVal Value As InfoBase)
             _minxf = value

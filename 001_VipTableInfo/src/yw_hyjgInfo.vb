@@ -64,7 +64,7 @@ Dim _chgmode As  InfoBase
 
 #End Region
 
-Public Property Id() As  InfoBase
+Public Property id() As  InfoBase
    Get
        Return me._id 
    End Get
@@ -73,7 +73,7 @@ Public Property Id() As  InfoBase
    End Set
 End Property   
 
-Public Property ParentId() As  InfoBase
+Public Property pid() As  InfoBase
    Get
        Return me._pid 
    End Get
@@ -82,7 +82,7 @@ Public Property ParentId() As  InfoBase
    End Set
 End Property   
 
-Public Property ChildId() As  InfoBase
+Public Property cid() As  InfoBase
    Get
        Return me._cid 
    End Get
@@ -109,7 +109,7 @@ Public Property state() As  InfoBase
    End Set
 End Property   
 
-Public Property PriceType() As  InfoBase
+Public Property picbz() As  InfoBase
    Get
        Return me._picbz 
    End Get
