@@ -1,5 +1,3 @@
-Imports VipTableInfo
-
 ''' <summary>VipTableInfo as its callers use it: a record per table row, its SQL text and its change tracking.</summary>
 Public Class VipTableInfoTests
 

@@ -252,6 +252,18 @@ End Class
 
 <System.CodeDom.Compiler.GeneratedCodeAttribute("svcutil", "3.0.4506.2152"),  _
  System.SerializableAttribute(),  _
+ System.Xml.Serialization.XmlTypeAttribute(TypeName:="ClientInfoBase.ClientMode", [Namespace]:="http://schemas.datacontract.org/2004/07/WcfClientClass")>  _
+Public Enum ClientInfoBaseClientMode
+    
+    Local
+    
+    LanEnd
+    
+    [End]
+End Enum
+
+<System.CodeDom.Compiler.GeneratedCodeAttribute("svcutil", "3.0.4506.2152"),  _
+ System.SerializableAttribute(),  _
  System.Diagnostics.DebuggerStepThroughAttribute(),  _
  System.ComponentModel.DesignerCategoryAttribute("code"),  _
  System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://schemas.datacontract.org/2004/07/WcfClientClass")>  _
