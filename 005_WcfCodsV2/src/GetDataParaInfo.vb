@@ -235,7 +235,7 @@ Public Class GetDataParaInfo
     Private Sub Check_POD_Config_IsNew()
         _Server_POD_Config_isNewVer = False
         _Server_POD_isNewVer = False
-        If Not My.Computer.FileSystem.DirectoryExists(Me._Path & "server_pod") Then
+        If Not My.Computer.FileSystem.DirectoryExists(Me._Path & "Server_Pod") Then
             Return
         End If
         Dim sIniFile As String = Me._Path & "Server_Pod\config.ini"
@@ -1665,7 +1665,7 @@ Public Class GetDataParaInfo
 
     Public ReadOnly Property server_Pod_RarFile() As String
         Get
-            If Not My.Computer.FileSystem.DirectoryExists(_Path & "server_pod") Then Return ""
+            If Not My.Computer.FileSystem.DirectoryExists(_Path & "Server_Pod") Then Return ""
             Dim sIniFile As String = Me._Path & "Server_Pod\config.ini"
             If Not My.Computer.FileSystem.FileExists(sIniFile) Then Return "" '如果没有配置,我们只传递通用文件
             Dim iProFile As String = ""
