@@ -17,7 +17,7 @@ Public Class WcfCodsV2Tests
         WriteIni("ParaSetup.Ini", "[Ver]", "Ver=2026-12-01", "[SC_DB]", "Tables=card", "Stable0=Sql=select id,syje,chgdate,chgtime from card where <@Part>;Name=card",
                  "[SC_ACC]", "Tables=card", "[XsSyncWhere]", "Xs=Cols=sc,ny,onlyid;Where=sc='@sc' and ny='@ny' and onlyid='@onlyid'", "[AllMode]", "AllTime=172800")
         WriteIni("StruSetup.Ini", "[Ver]", "Ver=2026-12-01", "[Stru]", "State=正常", "ChangeMode=全部")
-        Sql("delete from card; delete from Xs")
+        Sql("delete from card; delete from Xs; delete from xsSkjEnd; delete from skyworktime; delete from Bccard")
         AddCard("C1", "111", 100D, 500D, "2026-12-01", "08:00:00")
         AddCard("C2", "222", 0D, 10D, sToday, "00:00:01")
     End Sub
@@ -230,6 +230,23 @@ Public Class WcfCodsV2Tests
         Dim dOther As DataSet = Sales("X4")
         dOther.Tables(0).TableName = "XsFk"
         Assert.Null(oService.AcceptXs(oService.GetZipSDataSet(dOther), "0001", "01", "DOG1"))
+    End Sub
+
+    <Fact>
+    Public Sub Day_End_Cashier_Change_And_BC_Card_Rows_Land_In_Their_Own_Tables()
+        Dim oService As GetDataParaInfo = Service()
+        Dim dSet As DataSet = Sales("J1", "K1", "B1", "B2")
+        Dim dRows As DataRowCollection = dSet.Tables(0).Rows
+        dRows(0)("spno") = "JZBZ" : dRows(1)("spno") = "CHG_SKY" : dRows(2)("spno") = "BCCARD" : dRows(3)("spno") = "BCCARD"
+        dRows(1)("mc") = "张三" : dRows(2)("mc") = "BC卡" : dRows(2)("cd") = "BC9" : dRows(3)("spgg") = "VIP充值"
+        For iUpload As Integer = 1 To 2
+            Dim dReply As DataSet = oService.UnZipSDataSet(oService.AcceptXs(oService.GetZipSDataSet(dSet), "0001", "01", "DOG1"))
+            Assert.Equal({"J1", "K1", "B1"}, dReply.Tables("ReturnTab").Rows.Cast(Of DataRow).Select(Function(r) r("RunSql").ToString.Substring(r("RunSql").ToString.Length - 3, 2)))
+            Assert.Equal("1|1|1|0", String.Join("|", Sql("select count(*) from xsSkjEnd where xsonlyid = 'J1'"), Sql("select count(*) from skyworktime where onlyid = 'K1'"),
+                                                   Sql("select count(*) from Bccard where id = 'BC9'"), Sql("select count(*) from Xs")))
+        Next
+        Assert.Equal(3.5D, CDec(Sql("select bcje from Bccard")))
+        Assert.Equal(5.5D, CDec(Sql("select bchje from Bccard")))
     End Sub
 
     <Fact>

@@ -34,7 +34,10 @@ Namespace Dbhelpersqlserver
             _Connection.Open()
             If _IsDefault Then
                 Call New DbHelper().RunSqlIud("create table if not exists card (no1 text, id text, mc text, dh text, kl text, syje decimal(18,2), ljjf decimal(18,2), onlyid text, chgdate text, chgtime text);" &
-                    "create table if not exists Xs (sc text, ny text, jqh text, sky text, spno text, spgg text, mc text, longmc text, cd text, dw text, dssl decimal(18,3), xsje decimal(18,2), ctime text, yyy text, onlyid text, chgdate text, chgtime text, chgmode text)", _Connection)
+                    "create table if not exists Xs (sc text, ny text, jqh text, sky text, spno text, spgg text, mc text, longmc text, cd text, dw text, dssl decimal(18,3), xsje decimal(18,2), ctime text, yyy text, onlyid text, chgdate text, chgtime text, chgmode text);" &
+                    "create table if not exists xsSkjEnd (xsny text, xsonlyid text, ctime text, ask text, askid text, jqh text, sky text, chgdate text, chgtime text, onlyid text, xsny_h text);" &
+                    "create table if not exists skyworktime (ny text, ctime text, sc text, jqh text, sky text, skymc text, chgdate text, chgtime text, chgmode text, onlyid text, note text, serverdate text, servertime text);" &
+                    "create table if not exists Bccard (no1 text, ny text, sx int, id text, mc text, xz text, syje decimal(18,2), bcje decimal(18,2), bchje decimal(18,2), ctime text, blr text, czy text, cs int, ifdel text, ifdelyy text, onlyid text, chgdate text, chgtime text, chgmode text, mid text, serverdate text, servertime text, bindingmode text, bindingstring text)", _Connection)
             End If
         End Sub
 
