@@ -241,7 +241,8 @@ Public Class WcfCodsV2Tests
         dRows(1)("mc") = "张三" : dRows(2)("mc") = "BC卡" : dRows(2)("cd") = "BC9" : dRows(3)("spgg") = "VIP充值"
         For iUpload As Integer = 1 To 2
             Dim dReply As DataSet = oService.UnZipSDataSet(oService.AcceptXs(oService.GetZipSDataSet(dSet), "0001", "01", "DOG1"))
-            Assert.Equal({"J1", "K1", "B1"}, dReply.Tables("ReturnTab").Rows.Cast(Of DataRow).Select(Function(r) r("RunSql").ToString.Substring(r("RunSql").ToString.Length - 3, 2)))
+            Assert.Equal({"J1", "K1", "B1"}.Select(Function(sId) "delete from Xs  Where sc='0001' and ny='2026-12-14' and onlyid='" & sId & "'"),
+                         dReply.Tables("ReturnTab").Rows.Cast(Of DataRow).Select(Function(r) r("RunSql").ToString))
             Assert.Equal("1|1|1|0", String.Join("|", Sql("select count(*) from xsSkjEnd where xsonlyid = 'J1'"), Sql("select count(*) from skyworktime where onlyid = 'K1'"),
                                                    Sql("select count(*) from Bccard where id = 'BC9'"), Sql("select count(*) from Xs")))
         Next
