@@ -176,7 +176,9 @@ Imports System.Data.SqlClient
     Public Delegate Sub ValueChangingEventHandler(ByVal FieldName As String, ByVal value As Object)
     Public Delegate Sub ValueChangedEventHandler(ByVal FieldName As String, ByVal value As Object)
 
+    <NonSerialized()> _
     Public Event ValueChanging As ValueChangingEventHandler
+    <NonSerialized()> _
     Public Event ValueChanged As ValueChangedEventHandler
 
     Private Sub AddEvent()
