@@ -708,9 +708,9 @@ Public Class CardValueDataInfo
     End Function
 
     Public Function CheckHaveRun() As String
-        ' GetOnlyidAnd is evaluated before UpdateString runs SetOnlyId, so the condition uses the
-        ' key values as they stand at the call.
-        Return UpdateString(GetOnlyidAnd, "")
+        ' The key field list is passed, so the where part is built from the key fields after
+        ' UpdateString runs SetOnlyId.
+        Return UpdateString(GetOnlyId, "")
     End Function
 
     Public Function CheckNoHaveRun() As String
@@ -746,8 +746,10 @@ Public Class CardValueDataInfo
         Return "id"
     End Function
 
+    <NonSerialized()> _
     Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
 
+    <NonSerialized()> _
     Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
 
 
