@@ -17,8 +17,8 @@ Public Class ConsumeUpgradeInfo
     '以下一段如果有日历控件,可选择添加上，不想要事件可 从The begin to The end 从代码中排除
 #Region "Events Used for Date Time Picker"
 
-    Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
-    Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
     ' 初始化自动事件
     Private Sub AddEvent()
         Dim mInfoBase As InfoBase = Nothing
