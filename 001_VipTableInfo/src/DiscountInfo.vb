@@ -15,12 +15,12 @@ Public Class DiscountInfo
     ''' <summary>赋值改变时发生事件</summary>
     ''' <param name="FieldName">字段名称</param>
     ''' <param name="value">修改后的值</param>
-    Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
 
     ''' <summary>赋值改变后发生事件</summary>
     ''' <param name="FieldName">字段名称</param>
     ''' <param name="value">修改后的值</param>
-    Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
 
     Private Sub AddEvent()
         Dim myFi As System.Reflection.PropertyInfo
@@ -573,7 +573,7 @@ Public Class DiscountInfo
     ''' 检查现有库中，如果有，则执行 Update 语句
     ''' </summary>
     Public Function CheckHaveRun() As String
-        Return Me.UpdateString(Me.GetOnlyidAnd, "")
+        Return Me.UpdateString(Me.GetOnlyId(), "")
     End Function
 
 
