@@ -12,7 +12,9 @@ Public Class DiscountInfo2
     ''' <summary>
     ''' Raised with the field name when a field's InfoBase raises its own event. See AddEvent.
     ''' </summary>
+    <NonSerialized()> _
     Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> _
     Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
 
     ''' <summary>
