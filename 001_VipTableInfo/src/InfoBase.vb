@@ -89,8 +89,6 @@ Imports System.ComponentModel
     '名称
     Public Property name() As String
         Get
-            _visible = True
-            _isChanged = True
             Return _name
         End Get
         Set(ByVal value As String)
