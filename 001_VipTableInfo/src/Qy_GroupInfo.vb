@@ -21,8 +21,8 @@ Imports System.Data
     Private _chgtime As InfoBase '更新时间
     Private _chgmode As InfoBase '更新模式(N=New,C=Chg)
 
-    Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
-    Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
 
     Private Sub AddEvent()
         Dim oInfoBase As InfoBase = Nothing
