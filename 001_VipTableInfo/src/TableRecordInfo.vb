@@ -10,8 +10,8 @@ Imports System.Reflection
 Public Class TableRecordInfo
 
 #Region "定义事件"
-    Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
-    Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
     Private Sub AddEvent()
         Dim p As PropertyInfo
         Dim _InfoBase As InfoBase = Nothing
@@ -377,6 +377,7 @@ Public Class TableRecordInfo
                     sWheres = sWhere
                 End If
             End If
+            If Trim(sSelect) = "" Then sSelect = "*"
             Return "Select Top 1 " + sSelect + " from yw_sjzscz " + sWheres
         Catch ex As Exception
             Throw New ApplicationException(ex.Message, ex)
@@ -395,6 +396,7 @@ Public Class TableRecordInfo
                     sWheres = sWhere
                 End If
             End If
+            If Trim(sSelect) = "" Then sSelect = "*"
             Return "Select  " + sSelect + " from yw_sjzscz " + sWheres
         Catch ex As Exception
             Throw New ApplicationException(ex.Message, ex)
@@ -434,7 +436,6 @@ Public Class TableRecordInfo
         End If
         Dim dFind As Boolean = False
         For ss As Integer = 0 To Reader.Count - 1
-            dFind = True
             Dim ccName As String = LCase(Reader(ss).name)
             Dim pi As PropertyInfo = Me.GetType().GetProperty(ccName)
             If Not pi Is Nothing Then
@@ -443,6 +444,7 @@ Public Class TableRecordInfo
                 oInfo.oldvalue = Reader(ss).value
                 oInfo.isChanged = False
                 oInfo.visible = True
+                dFind = True
             End If
         Next
         If dFind Then
