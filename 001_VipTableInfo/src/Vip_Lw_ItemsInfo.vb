@@ -15,7 +15,9 @@ Public Class Vip_Lw_ItemsInfo
         Descriptor
     End Enum
 
+    <NonSerialized()> _
     Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> _
     Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
 
     Private Sub AddEvent()
