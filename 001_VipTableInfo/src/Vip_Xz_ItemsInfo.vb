@@ -5,8 +5,8 @@ Imports System.Data
 
 <Serializable()> Public Class Vip_Xz_ItemsInfo
 #Region "   全局事件  "
-    Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
-    Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
     Private Sub AddEvent()
 
         Dim oField As InfoBase = Nothing
@@ -488,7 +488,6 @@ Imports System.Data
         Dim oField As InfoBase
         Dim oPInfo As System.Reflection.PropertyInfo
         For iRow = 0 To Reader.Count - 1
-            dConvert = True
             oPInfo = Me.GetType().GetProperty(LCase(Reader(iRow).name))
             If Not oPInfo Is Nothing Then
                 oField = CType(oPInfo.GetValue(Me, Nothing), InfoBase)
@@ -496,6 +495,7 @@ Imports System.Data
                 oField.oldvalue = Reader(iRow).value
                 oField.isChanged = False
                 oField.visible = True
+                dConvert = True
             End If
         Next
         If dConvert Then Return Me Else Return Nothing
@@ -599,7 +599,7 @@ Imports System.Data
     ''' <remarks></remarks>
     Public Function CheckHaveRun() As String
 
-        Return UpdateString(GetOnlyidAnd, "", True, True)
+        Return UpdateString(GetOnlyId, "", True, True)
 
     End Function
     ''' <summary>
