@@ -52,9 +52,9 @@ Public Class Yw_GroupInfo
     Private _chgmode As InfoBase
 
 #Region "Common Events"
-    Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
 
-    Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
 
     ''' <summary>
     ''' Subscribes to every InfoBase property, so a change to any single field is raised again as
