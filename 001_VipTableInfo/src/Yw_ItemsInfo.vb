@@ -17,7 +17,9 @@ Public Class Yw_ItemsInfo
     ''' Relayed from every InfoBase hooked in AddEvent, carrying the FieldName that InfoBase
     ''' reports.
     ''' </summary>
+    <NonSerialized()> _
     Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)     '当某个属性值发生变化时触发
+    <NonSerialized()> _
     Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)     '当某个属性值发生变化时触发
 #End Region
 
