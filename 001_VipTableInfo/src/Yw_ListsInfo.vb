@@ -51,7 +51,7 @@ Imports System.IO
     ''' <param name="FieldName">字段名称</param>
     ''' <param name="value">改变的值</param>
     ''' <remarks></remarks>
-    Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
 
     ''' <summary>
     ''' 值在变化之后事件
@@ -59,7 +59,7 @@ Imports System.IO
     ''' <param name="FieldName">字段名称</param>
     ''' <param name="value">改变的值</param>
     ''' <remarks></remarks>
-    Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
 
     Private Sub AddEvent()
         Dim oTemp As InfoBase = Nothing
