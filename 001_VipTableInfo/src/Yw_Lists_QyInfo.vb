@@ -16,8 +16,8 @@ Public Class Yw_Lists_QyInfo
     Private _chgmode As InfoBase
     Private _onlyid As InfoBase
     '发生事件接口声明*****************************************************
-    Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
-    Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
     '***************************************************************************
     '为所有的Info建立事件
     Private Sub AddEvent()
