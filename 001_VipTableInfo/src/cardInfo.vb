@@ -1126,7 +1126,6 @@ Public Enum ValueOne
         Dim bHave As Boolean = False
         Dim oInfo As InfoBase
         For nI = 0 To Reader.Count - 1
-            bHave = True
 
             oProp = Me.GetType.GetProperty(LCase(Reader(nI).name))
             If Not oProp Is Nothing Then
@@ -1135,6 +1134,7 @@ Public Enum ValueOne
                 oInfo.oldvalue = Reader(nI).value
                 oInfo.isChanged = False
                 oInfo.visible = True
+                bHave = True
             End If
         Next
         If bHave Then
