@@ -35,7 +35,9 @@ Public Class sms_groupInfo
     Private _chgmode As InfoBase
 
 
+    <NonSerialized()> _
     Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> _
     Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
 
     Private Sub AddEvent()
