@@ -10,8 +10,8 @@ Public Class vip_pq_backInfo
         Visible
         Descriptor
     End Enum
-    Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
-    Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
 #Region "字段"
     Private _ny As New InfoBase("ny", "ny"               ,""               ,"ny")
     Private _time As New InfoBase("time", "time"             ,""               ,"time")
