@@ -653,8 +653,8 @@ Public Class yw_dpjejfInfo
     ''' <remarks>自动更新日期和唯一值,更新列中自动不加入id列，插入列中自动不加入 chgmode 列 </remarks>
     Public Function CheckHaveRun() As String
         ' With four arguments this resolves to the four-parameter UpdateString overload, so the
-        ' And-condition string from GetOnlyidAnd arrives as sWhereFieldList.
-        Return UpdateString(GetOnlyidAnd(), "", True, True)
+        ' key field list from GetOnlyId arrives as sWhereFieldList.
+        Return UpdateString(GetOnlyId(), "", True, True)
     End Function
     ''' <summary>存在不更新，不存在就插入新记录</summary>
     ''' <remarks>自动更新日期和唯一值,更新列中自动不加入id列，插入列中自动不加入 chgmode 列 </remarks>
