@@ -134,7 +134,9 @@ Partial Public Class yw_dxmodInfo
         Next
     End Sub
 #End Region
+    <NonSerialized()> _
     Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> _
     Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
     Private Sub AddEvent()
         Dim oTmp As InfoBase = Nothing
