@@ -261,6 +261,7 @@ Partial Public Class yw_dxmodInfo
         For Each oProperty In Me.GetType().GetProperties
             oInfo = CType(oProperty.GetValue(Me, Nothing), InfoBase)
             oInfo.oldvalue = oInfo.value
+            oInfo.isChanged = False
         Next
     End Sub
 #End Region
