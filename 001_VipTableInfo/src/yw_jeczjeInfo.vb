@@ -564,7 +564,8 @@ Public Class yw_jeczjeInfo
                     sFinalWhere = sWhere
                 End If
             End If
-            ' "Top 1" is SQL Server syntax. sSelect is inserted as given.
+            ' "Top 1" is SQL Server syntax. An empty sSelect selects all columns.
+            If sSelect = "" Then sSelect = "*"
             sReturn = "Select Top 1 " & sSelect & " from yw_jeczje " & sFinalWhere
             Return sReturn
         Catch ex As Exception
@@ -601,6 +602,7 @@ Public Class yw_jeczjeInfo
             End If
             ' This is the same filter rule as GetOne but without Top, so all matching rows are
             ' returned.
+            If sSelect = "" Then sSelect = "*"
             sReturn = "Select  " & sSelect & " from yw_jeczje " & sFinalWhere
             Return sReturn
 
@@ -782,7 +784,7 @@ Public Class yw_jeczjeInfo
 
         ' This gives the update for a row that already exists, keyed on the id, cid and indexid
         ' values. CheckNoHaveRun gives the insert, and CheckString tells which applies.
-        Return Me.UpdateString(GetOnlyidAnd(), "")
+        Return Me.UpdateString(GetOnlyId(), "")
 
     End Function
 
