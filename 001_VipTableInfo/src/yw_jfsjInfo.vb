@@ -25,8 +25,8 @@ Public Class yw_jfsjInfo
     Private Sub VChanged(ByVal FieldName As String, ByVal value As Object)
         RaiseEvent ValueChanged(FieldName, value)
     End Sub
-    Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
-    Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
 
     Private _id As InfoBase
     Public Property id() As InfoBase
@@ -542,9 +542,11 @@ Public Class yw_jfsjInfo
 
         For Each pi In Me.GetType.GetProperties()
             ' DirectCast assumes every public property returns InfoBase. Adding a public property
-            ' of another type makes this and getValueS throw. Only oldvalue is set here.
+            ' of another type makes this and getValueS throw. Here oldvalue takes the current value
+            ' and isChanged is cleared.
             tInfo = DirectCast(pi.GetValue(Me, Nothing), InfoBase)
             tInfo.oldvalue = tInfo.value
+            tInfo.isChanged = False
         Next
     End Sub
     Public Function GetOnlyidAnd() As String
