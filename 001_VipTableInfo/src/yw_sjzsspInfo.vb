@@ -9,9 +9,9 @@ Public Class yw_sjzsspInfo
     ''' once instead of per field.
     ''' </summary>
     Public Delegate Sub ValueChangingEventHandler(ByVal FieldName As String, ByVal value As Object)
-    Public Event ValueChanging As ValueChangingEventHandler
+    <NonSerialized()> Public Event ValueChanging As ValueChangingEventHandler
     Public Delegate Sub ValueChangedEventHandler(ByVal FieldName As String, ByVal value As Object)
-    Public Event ValueChanged As ValueChangedEventHandler
+    <NonSerialized()> Public Event ValueChanged As ValueChangedEventHandler
 
 
     Private Sub AddEvent()
@@ -230,8 +230,8 @@ Public Class yw_sjzsspInfo
             StreamingContext(System.Runtime.Serialization.StreamingContextStates.Clone)
         bf = New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter( _
                         Nothing, context)
-        ' The event delegates are serialized along with the fields, so every handler attached to
-        ' ValueChanging or ValueChanged must be serializable or Serialize throws. The result
+        ' The handlers attached to ValueChanging or ValueChanged are not serialized, so the copy
+        ' starts with no subscribers of its own. The result
         ' shares no InfoBase objects with this instance.
         bf.Serialize(ms, Me)
         ms.Seek(0, System.IO.SeekOrigin.Begin)
