@@ -8,10 +8,12 @@ Public Class yw_xjjeyhInfo
 	''' <summary>
 	''' 值 已改变 事件
 	''' </summary>
+	<NonSerialized()>
 	Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
 	''' <summary>
 	''' 值 继续改变 事件
 	''' </summary>
+	<NonSerialized()>
 	Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
 
 	''' <summary>
@@ -226,8 +228,9 @@ Public Class yw_xjjeyhInfo
 	''' 设置 更新日期,更新时间
 	''' </summary>
 	Public Sub SetDateTime()
-		_chgdate.value = Format(DateTime.Now, "yyyy-MM-dd")
-		_chgtime.value = Format(Now(), "HH:mm:ss")
+		Dim dNow As DateTime = DateTime.Now
+		_chgdate.value = Format(dNow, "yyyy-MM-dd")
+		_chgtime.value = Format(dNow, "HH:mm:ss")
 		' Clearing the flags after assigning leaves the automatic stamps marked as unchanged.
 		_chgdate.isChanged = False
 		_chgtime.isChanged = False
@@ -632,7 +635,7 @@ Public Class yw_xjjeyhInfo
 	''' <param name="dRow">行数据; Output,为Null时不返回数值</param>
 	''' <remarks>如果数据源包含表的字段，则将 Info 中 InfoBase 的值转换到  DataRow 的对应的列中</remarks>
 	Public Sub Convert(ByVal _yw_xjjeyhInfo As yw_xjjeyhInfo, ByRef dRow As DataRow)
-		If dRow Is Nothing Then
+		If dRow Is Nothing OrElse _yw_xjjeyhInfo Is Nothing Then
 			Return
 		End If
 		Dim dReturn As Boolean = False
@@ -714,7 +717,7 @@ Public Class yw_xjjeyhInfo
 	''' 检测 当前数据 如果存在则更新该数据 ,如不存在则 插入数据(通过唯一值 匹配)
 	''' </summary>
 	Public Function CheckHaveRun() As String
-		Return UpdateString(GetOnlyidAnd, "", True, True)
+		Return UpdateString(GetOnlyId, "", True, True)
 	End Function
 	''' <summary>
 	''' 检测 当前数据 如果存在则 不做 处理 ,如不存在则 插入数据(通过唯一值 匹配)
