@@ -771,6 +771,10 @@ Public Class GetDataParaInfo
     ''' <remarks></remarks>
     Public Function AcceptXs(ByVal dZipSet As Byte(), ByVal sSc As String, ByVal sSkj As String, ByVal sDog_Id As String) As Byte()
         Dim dSet As DataSet = Me.UnZipSDataSet(dZipSet)
+        If dSet Is Nothing Then
+            WriteFile_Xs("[" & sSc & "." & sSkj & "]Error AcceptXs：UnZipSDataSet return nothing", "APP")
+            Return Nothing
+        End If
         Dim k As Integer = 0
         Dim iAll As Integer = 0, iRun As Integer = 0, iHaveRun As Integer = 0    '返回客户端销售的参数
         Dim sCheck As String = "", sInsertSql As String = "", sXsTablename As String = "", sRjXsName As String = "", sAskResult As String = ""
@@ -977,34 +981,34 @@ Public Class GetDataParaInfo
         sInsert += "'{ifdel}','{ifdelyy}','{onlyid}','{chgdate}','{chgtime}','{chgmode}','{mid}','{serverdate}',"
         sInsert += "'{servertime}','{bindingmode}','{bindingstring}'"
         sInsert += ")"
-        sInsert = Acctools.ReplaceExp(sInsert, "{no1}", dXsRow.Item("sc").ToString)
-        sInsert = Acctools.ReplaceExp(sInsert, "{ny}", dXsRow.Item("ny").ToString)
+        sInsert = Acctools.ReplaceExp(sInsert, "{no1}", SqlText(dXsRow.Item("sc")))
+        sInsert = Acctools.ReplaceExp(sInsert, "{ny}", SqlText(dXsRow.Item("ny")))
         sInsert = Acctools.ReplaceExp(sInsert, "{sx}", "77")
-        sInsert = Acctools.ReplaceExp(sInsert, "{id}", dXsRow.Item("cd").ToString)
-        sInsert = Acctools.ReplaceExp(sInsert, "{mc}", dXsRow.Item("mc").ToString)
-        sInsert = Acctools.ReplaceExp(sInsert, "{xz}", dXsRow.Item("dw").ToString)
+        sInsert = Acctools.ReplaceExp(sInsert, "{id}", SqlText(dXsRow.Item("cd")))
+        sInsert = Acctools.ReplaceExp(sInsert, "{mc}", SqlText(dXsRow.Item("mc")))
+        sInsert = Acctools.ReplaceExp(sInsert, "{xz}", SqlText(dXsRow.Item("dw")))
         dje = Val(dXsRow.Item("dssl").ToString)
         sInsert = Acctools.ReplaceExp(sInsert, "{syje}", dje.ToString)      '剩余金额
         dje = CDec(Val(dXsRow.Item("xsje").ToString))
         sInsert = Acctools.ReplaceExp(sInsert, "{bcje}", dje.ToString)
         dje = CDec(Val(dXsRow.Item("xsje").ToString) + Val(dXsRow.Item("dssl").ToString))
         sInsert = Acctools.ReplaceExp(sInsert, "{bchje}", dje.ToString)
-        sInsert = Acctools.ReplaceExp(sInsert, "{ctime}", dXsRow.Item("ctime").ToString)
-        sInsert = Acctools.ReplaceExp(sInsert, "{blr}", dXsRow.Item("jqh").ToString)
-        sInsert = Acctools.ReplaceExp(sInsert, "{czy}", dXsRow.Item("sky").ToString)
+        sInsert = Acctools.ReplaceExp(sInsert, "{ctime}", SqlText(dXsRow.Item("ctime")))
+        sInsert = Acctools.ReplaceExp(sInsert, "{blr}", SqlText(dXsRow.Item("jqh")))
+        sInsert = Acctools.ReplaceExp(sInsert, "{czy}", SqlText(dXsRow.Item("sky")))
         sInsert = Acctools.ReplaceExp(sInsert, "{cs}", "79")
         sInsert = Acctools.ReplaceExp(sInsert, "{ifdel}", "N")
         sInsert = Acctools.ReplaceExp(sInsert, "{serverdate}", serverDate)
         sInsert = Acctools.ReplaceExp(sInsert, "{servertime}", serverTime)
         sInsert = Acctools.ReplaceExp(sInsert, "{ifdelyy}", "门店IC卡充值")
-        sInsert = Acctools.ReplaceExp(sInsert, "{onlyid}", dXsRow.Item("onlyid").ToString)
-        sInsert = Acctools.ReplaceExp(sInsert, "{chgdate}", dXsRow.Item("chgdate").ToString)
-        sInsert = Acctools.ReplaceExp(sInsert, "{chgtime}", dXsRow.Item("chgtime").ToString)
-        sInsert = Acctools.ReplaceExp(sInsert, "{chgmode}", dXsRow.Item("chgmode").ToString)
-        sInsert = Acctools.ReplaceExp(sInsert, "{mid}", dXsRow.Item("longmc").ToString)
+        sInsert = Acctools.ReplaceExp(sInsert, "{onlyid}", SqlText(dXsRow.Item("onlyid")))
+        sInsert = Acctools.ReplaceExp(sInsert, "{chgdate}", SqlText(dXsRow.Item("chgdate")))
+        sInsert = Acctools.ReplaceExp(sInsert, "{chgtime}", SqlText(dXsRow.Item("chgtime")))
+        sInsert = Acctools.ReplaceExp(sInsert, "{chgmode}", SqlText(dXsRow.Item("chgmode")))
+        sInsert = Acctools.ReplaceExp(sInsert, "{mid}", SqlText(dXsRow.Item("longmc")))
         sInsert = Acctools.ReplaceExp(sInsert, "{bindingmode}", "XS")
-        sInsert = Acctools.ReplaceExp(sInsert, "{bindingstring}", dXsRow.Item("ny").ToString & ";" & dXsRow.Item("onlyid").ToString)
-        dNewRow.Item("sqlcheck") = "select top 1 'Y' from bccard where ny='" & dXsRow.Item("ny").ToString & "' and id='" & dXsRow.Item("cd").ToString & "' and onlyid='" & dXsRow.Item("onlyid").ToString & "'"
+        sInsert = Acctools.ReplaceExp(sInsert, "{bindingstring}", SqlText(dXsRow.Item("ny")) & ";" & SqlText(dXsRow.Item("onlyid")))
+        dNewRow.Item("sqlcheck") = "select top 1 'Y' from bccard where ny='" & SqlText(dXsRow.Item("ny")) & "' and id='" & SqlText(dXsRow.Item("cd")) & "' and onlyid='" & SqlText(dXsRow.Item("onlyid")) & "'"
         dNewRow.Item("SqlHaveRun") = ""  '已经存在执行的语句
         dNewRow.Item("SqlNoHaveRun") = sInsert
 
@@ -1016,8 +1020,8 @@ Public Class GetDataParaInfo
         Dim serverTime As String = Format(Date.Now, "HH:mm:ss")
         sInsert = "insert into skyworktime(ny,ctime,sc,jqh,sky,skymc,chgdate,chgtime,chgmode,onlyid,note,serverdate,servertime) values "
         sInsert += " ('{0}','{1}','{2}','{3}','{4}','{5}','{6}','{7}','{8}','{9}','{10}','{11}','{12}')"
-        sInsert = String.Format(sInsert, dXsRow.Item("ny").ToString, dXsRow.Item("ctime").ToString, dXsRow.Item("sc").ToString, dXsRow.Item("jqh"), dXsRow.Item("sky").ToString, dXsRow.Item("mc").ToString, dXsRow.Item("chgdate").ToString, dXsRow.Item("chgtime").ToString, "K", dXsRow.Item("onlyid").ToString, dXsRow.Item("longmc").ToString, serverDate, serverTime)
-        dNewRow.Item("sqlcheck") = "select top 1 'Y' from skyworktime where ny='" & dXsRow.Item("ny").ToString & "' and onlyid='" & dXsRow.Item("onlyid").ToString & "'"
+        sInsert = String.Format(sInsert, SqlText(dXsRow.Item("ny")), SqlText(dXsRow.Item("ctime")), SqlText(dXsRow.Item("sc")), SqlText(dXsRow.Item("jqh")), SqlText(dXsRow.Item("sky")), SqlText(dXsRow.Item("mc")), SqlText(dXsRow.Item("chgdate")), SqlText(dXsRow.Item("chgtime")), "K", SqlText(dXsRow.Item("onlyid")), SqlText(dXsRow.Item("longmc")), serverDate, serverTime)
+        dNewRow.Item("sqlcheck") = "select top 1 'Y' from skyworktime where ny='" & SqlText(dXsRow.Item("ny")) & "' and onlyid='" & SqlText(dXsRow.Item("onlyid")) & "'"
         dNewRow.Item("SqlHaveRun") = ""  '已经存在执行的语句
         dNewRow.Item("SqlNoHaveRun") = sInsert
 
@@ -1028,8 +1032,8 @@ Public Class GetDataParaInfo
 
         sInsert = "insert into xsSkjEnd (xsny,xsonlyid,ctime,ask,askid,jqh,sky,chgdate,chgtime,onlyid,xsny_h) values "
         sInsert += " ('{0}','{1}','{2}','{3}','{4}','{5}','{6}','{7}','{8}','{9}','{10}')"
-        sInsert = String.Format(sInsert, dXsRow.Item("ny").ToString, dXsRow.Item("onlyid").ToString, dXsRow.Item("ctime").ToString, "S", dXsRow.Item("sc").ToString, dXsRow.Item("jqh").ToString, dXsRow.Item("sky").ToString, dXsRow.Item("chgdate").ToString, dXsRow.Item("chgtime").ToString, dXsRow.Item("onlyid").ToString, dXsRow.Item("yyy").ToString)
-        dNewRow.Item("sqlcheck") = "select top 1 'Y' from XsSkjEnd where xsny='" & dXsRow.Item("ny").ToString & "' and xsonlyid='" & dXsRow.Item("onlyid").ToString & "'"
+        sInsert = String.Format(sInsert, SqlText(dXsRow.Item("ny")), SqlText(dXsRow.Item("onlyid")), SqlText(dXsRow.Item("ctime")), "S", SqlText(dXsRow.Item("sc")), SqlText(dXsRow.Item("jqh")), SqlText(dXsRow.Item("sky")), SqlText(dXsRow.Item("chgdate")), SqlText(dXsRow.Item("chgtime")), SqlText(dXsRow.Item("onlyid")), SqlText(dXsRow.Item("yyy")))
+        dNewRow.Item("sqlcheck") = "select top 1 'Y' from XsSkjEnd where xsny='" & SqlText(dXsRow.Item("ny")) & "' and xsonlyid='" & SqlText(dXsRow.Item("onlyid")) & "'"
         dNewRow.Item("SqlHaveRun") = ""  '已经存在执行的语句
         dNewRow.Item("SqlNoHaveRun") = sInsert
 
@@ -1103,9 +1107,13 @@ Public Class GetDataParaInfo
     Private Function GetFindWhere(ByVal dRow As DataRow, ByVal sUseList As String, ByVal tableSyncWhere As String) As String
         Dim sms() As String = sUseList.Split(",") : Dim sWhere As String = tableSyncWhere
         For Each dCol As String In sms
-            sWhere = Acctools.ReplaceExp(sWhere, "@" & dCol, dRow(dCol))
+            sWhere = Acctools.ReplaceExp(sWhere, "@" & dCol, SqlText(dRow(dCol)))
         Next
         Return sWhere
+    End Function
+
+    Private Function SqlText(ByVal oValue As Object) As String
+        Return Replace(Convert.ToString(oValue), "'", "''")
     End Function
 
     Private Function CreateCheckAndRunTable() As DataTable
@@ -1122,13 +1130,15 @@ Public Class GetDataParaInfo
     Public Function AcceptXsFromDream2(ByVal dZipSet As Byte(), ByVal sWcfInfo As String, ByVal sBz As String, ByVal sSc As String, ByVal sSkj As String, ByVal sGateway As String) As Byte()
         WriteFile("开始深入层次得到传递【销售】数据!!...", "APP")
         Dim _IsTestTrue As Boolean = False
+        Dim k As New GetWcfDataSet.AccWcfData(System.AppDomain.CurrentDomain.SetupInformation.ApplicationBase & "\Setup.Ini", GetWcfDataSet.AccWcfData.SendMode.Local)
         Try
-            Dim k As New GetWcfDataSet.AccWcfData(System.AppDomain.CurrentDomain.SetupInformation.ApplicationBase & "\Setup.Ini", GetWcfDataSet.AccWcfData.SendMode.Local)
             Return k.SendXsFromDream2(dZipSet, sWcfInfo, sBz, sSc, sSkj, sGateway)
         Catch ex As Exception
             WriteFile("传递数据...!!FromDream2" & ex.Message, "APP")
             If Not ex.InnerException Is Nothing Then WriteFile("【Inner】" & vbCrLf & ex.InnerException.Message, "APP")
             Return Nothing
+        Finally
+            k.Dispose() : k = Nothing
         End Try
     End Function
 
@@ -1485,6 +1495,7 @@ Public Class GetDataParaInfo
             Tab = CType(mSet1, DataSet)
             Return Tab
         Catch ex As Exception
+            WriteFile("UnZipSDataSet:" & ex.Message, "APP")
             Return Nothing
         Finally
 
