@@ -26,8 +26,8 @@ Public Class BcCardInfo
     Private _chgmode As New InfoBase("chgmode", "chgmode", "N", "chgmode")
 
 
-Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
-Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
+<NonSerialized()> Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
+<NonSerialized()> Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
 
     ''' <summary>
     ''' Handlers attach to the InfoBase objects held at construction time. An object assigned later

@@ -35,9 +35,9 @@ Public Class CardDataInfo
     Private _chgmode As InfoBase
 
     '值发生变化的事件
-    Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
     '值发生变化
-    Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
 
     Public Enum ValueOne As Integer
         Value = 0

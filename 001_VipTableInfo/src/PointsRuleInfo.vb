@@ -30,8 +30,8 @@ Public Class PointsRuleInfo
 #End Region
 
 #Region "事件定义"
-    Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
-    Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
 
     '类的成员不断发生变化时，要触发新的事件，通知使用者,使用者可在自己的软件里做出一些动作
     Private Sub AddEvent()

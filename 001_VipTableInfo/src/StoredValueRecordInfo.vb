@@ -18,8 +18,8 @@ Public Class StoredValueRecordInfo
 	Private _chgmode As InfoBase
 
 
-	Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
-	Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
+	<NonSerialized()> Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
+	<NonSerialized()> Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
 
 
 	Private Sub AddEvent()

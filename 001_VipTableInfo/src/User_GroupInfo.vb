@@ -3,8 +3,8 @@ Imports VipTools
 <Serializable()> _
 Public Class User_GroupInfo
 
-    Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
-    Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
     Private Sub AddEvent()
         Dim PInfo As System.Reflection.PropertyInfo
         Dim oInfo As InfoBase = Nothing

@@ -1,8 +1,8 @@
 <System.Serializable()> _
 Public Class Vip_Xz_ListsInfo
 
-    Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
-    Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
     Private Sub AddEvent()
         ' Only the InfoBase objects held at this moment are wired. The property setters do not
         ' call this, so an object assigned later does not forward its events.
@@ -196,7 +196,7 @@ Public Class Vip_Xz_ListsInfo
     Public Function clone() As Vip_Xz_ListsInfo
         Dim oStream As System.IO.MemoryStream = New System.IO.MemoryStream
         ' This is a deep copy through serialization. Every object reachable from the instance,
-        ' including subscribers to its events, must be serializable or Serialize throws.
+        ' except subscribers to its events, must be serializable or Serialize throws.
         Dim fmt As System.Runtime.Serialization.IFormatter = New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter(Nothing, New System.Runtime.Serialization.StreamingContext(System.Runtime.Serialization.StreamingContextStates.Clone))
         fmt.Serialize(oStream, Me)
         oStream.Seek(0, IO.SeekOrigin.Begin)

@@ -79,8 +79,8 @@ Public Class cardInfo
     Private _otherje2 As VipTableInfo.InfoBase
     Private _otherje3 As VipTableInfo.InfoBase
     Public Tag_o As Object
-    Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
-    Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
     Private Sub AddEvent()
         Dim oInfo As VipTableInfo.InfoBase = Nothing
         Dim oProp As PropertyInfo

@@ -18,8 +18,8 @@ Public Class sms_modeInfo
     'chgtime , 修改时间,
     'chgmode , 更新模式,1:所有 2:不更新0：不加密 1：只加密密码字段，客户端报表时使用，2：所有字段都不加密 
     '-End--sms_mode
-    Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
-    Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
     ''' <summary>
     ''' Only the InfoBase instances held when a constructor runs are hooked up. An InfoBase assigned
     ''' later through a property setter is not forwarded to ValueChanging or ValueChanged.

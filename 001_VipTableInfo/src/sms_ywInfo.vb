@@ -4,13 +4,13 @@ Imports System.Runtime.Serialization
 Imports System.IO
 
 ''' <summary>
-''' clone deep-copies through BinaryFormatter. Every field, including each InfoBase and any handlers
-''' attached to the events, must stay serializable.
+''' clone deep-copies through BinaryFormatter. Every field, including each InfoBase, must stay
+''' serializable. Handlers attached to the events are left out of the copy.
 ''' </summary>
 <Serializable()>
 Public Class sms_ywInfo
-    Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
-    Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
     Public Enum ValueOne
         Value = 0
         OldValue = 1

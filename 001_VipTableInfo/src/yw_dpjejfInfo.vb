@@ -37,8 +37,8 @@ Public Class yw_dpjejfInfo
         Private _chgtime As InfoBase
         Private _chgmode As InfoBase
     '定义一个事件出来，以便外界可以捕捉这个事件的发生
-    Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
-    Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
 
     '添加事件到类中
     Private Sub AddEvent()

@@ -34,8 +34,8 @@ Public Class yw_dpjeyhInfo
         Descriptor
     End Enum
 
-    Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
-    Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
 
     ''' <summary>
     ''' This walks the public properties and forwards the ValueChanging and ValueChanged events of

@@ -15,8 +15,8 @@ Public Class yw_dpsljfInfo
     Private _chgmode As InfoBase
 
     #Region "定义事件"
-    Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
-    Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
 
     ''' <summary>
     ''' Reflects over public properties, so it must run only after every backing field is built; any

@@ -30,8 +30,8 @@ Dim _chgmode As  InfoBase
 
 #Region " 事件 "
 
-        Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
-		Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
+        <NonSerialized()> Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
+		<NonSerialized()> Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
 
 #End Region
 

@@ -28,9 +28,9 @@ Public Class yw_jeczjeInfo
     ''' <history>
     '''    2008-1-22 
     ''' </history>
-    Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
 
-    Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
 
     ''' <summary>
     ''' 应该在创建类的时候增加事件

@@ -8,8 +8,8 @@ Imports System.IO
 ''' </summary>
 <Serializable()> _
 Public Class yw_jeczjfInfo
-    Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
-    Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Public Event ValueChanging(ByVal FieldName As String, ByVal value As Object)
+    <NonSerialized()> Public Event ValueChanged(ByVal FieldName As String, ByVal value As Object)
 
     ''' <summary>
     ''' These values select which InfoBase member getValueS returns.

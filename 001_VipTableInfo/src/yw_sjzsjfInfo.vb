@@ -19,8 +19,8 @@ Public Class yw_sjzsjfInfo
     Private _chgmode As InfoBase
 	
 	#Region "Need  Add Event"
-Public Event ValueChanging(ByVal FieldName As String,ByVal value As Object)
-Public Event ValueChanged(ByVal FieldName As String,ByVal value As Object)
+<NonSerialized()> Public Event ValueChanging(ByVal FieldName As String,ByVal value As Object)
+<NonSerialized()> Public Event ValueChanged(ByVal FieldName As String,ByVal value As Object)
 ''' <summary>
 ''' Only InfoBase instances present when this runs get their events forwarded. An InfoBase assigned
 ''' later through a property setter raises nothing on this record.
