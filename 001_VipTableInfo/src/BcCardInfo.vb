@@ -539,7 +539,7 @@ End Sub
         ''' restamp the date and time and rebuild onlyid.
         ''' </summary>
         Public Function CheckHaveRun() As String
-            Return UpdateString(GetOnlyidAnd, "", True, True)
+            Return UpdateString(GetOnlyId, "", True, True)
         End Function
         Public Function CheckNoHaveRun() As String
             Return InsertString(GetOnlyId(), "", True, True)

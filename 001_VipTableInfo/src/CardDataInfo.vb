@@ -725,7 +725,7 @@ Public Class CardDataInfo
 
     Public Function CheckHaveRun() As String
         '已存在时，修改值
-        Return UpdateString(GetOnlyidAnd, "", True, True)
+        Return UpdateString(GetOnlyId, "", True, True)
     End Function
 
     Public Function CheckNoHaveRun() As String

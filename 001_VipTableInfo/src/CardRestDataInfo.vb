@@ -594,7 +594,7 @@ Imports System.Data.SqlClient
     End Function
 
     Public Function CheckHaveRun() As String
-        Return UpdateString(GetOnlyidAnd(), "", True, True)
+        Return UpdateString(GetOnlyId(), "", True, True)
     End Function
 
     Public Function CheckNoHaveRun() As String

@@ -641,7 +641,7 @@ Public Class ConsumeUpgradeInfo
     ''' </summary>
     ''' <returns>string of insert or update</returns>
     Public Function CheckHaveRun() As String
-        Return UpdateString(GetOnlyidAnd(), "", True, True)
+        Return UpdateString(GetOnlyId(), "", True, True)
     End Function
     ''' <summary>
     ''' 检查行不存在则插入,如果存在则更新

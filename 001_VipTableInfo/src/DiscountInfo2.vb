@@ -665,7 +665,7 @@ Public Class DiscountInfo2
     Public Function CheckHaveRun() As String
         ' Both flags are True, so calling this restamps chgdate and chgtime and rebuilds onlyid on
         ' this object.
-        Return UpdateString(Me.GetOnlyidAnd, "", True, True)
+        Return UpdateString(Me.GetOnlyId, "", True, True)
     End Function
     ''' <summary>
     ''' 按照提交记录，检验不存在记录的情况

@@ -501,7 +501,7 @@
 
     Public Function CheckHaveRun() As String
 
-        Return UpdateString(GetOnlyidAnd(), "")
+        Return UpdateString(GetOnlyId(), "")
 
     End Function
 

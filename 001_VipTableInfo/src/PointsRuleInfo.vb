@@ -651,7 +651,7 @@ Public Class PointsRuleInfo
     Public Function CheckHaveRun() As String
         ' Uses the overload that takes a field list and an exclusion list, with no fields
         ' excluded.
-        Return UpdateString(GetOnlyidAnd(), "")
+        Return UpdateString(GetOnlyId(), "")
     End Function
 
     '检查不存在的的新增

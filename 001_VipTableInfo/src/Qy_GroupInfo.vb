@@ -501,7 +501,7 @@ Imports System.Data
         Return "Select Top 1 'Y' from  " & TableName() & " Where " & GetOnlyidAnd()
     End Function
     Public Function CheckHaveRun() As String
-        Return UpdateString(GetOnlyidAnd(), "")
+        Return UpdateString(GetOnlyId(), "")
     End Function
     Public Function CheckNoHaveRun() As String
         Return InsertString(GetOnlyId, "")

@@ -507,7 +507,7 @@ Public Class StoredValueRecordInfo
 	End Function
 
 	Public Function CheckHaveRun() As String
-		Return UpdateString(GetOnlyidAnd(), "")
+		Return UpdateString(GetOnlyId(), "")
 	End Function
 
 	Public Function CheckNoHaveRun() As String

@@ -517,7 +517,7 @@ Public Class TableRecordInfo
         Return "Select Top 1 'Y' from  " + TableName() + " Where " + GetOnlyidAnd()
     End Function
     Public Function CheckHaveRun() As String
-        Return UpdateString(GetOnlyidAnd(), "", True, True)
+        Return UpdateString(GetOnlyId(), "", True, True)
     End Function
     Public Function CheckNoHaveRun() As String
         Return InsertString(GetOnlyId(), "", True, True)

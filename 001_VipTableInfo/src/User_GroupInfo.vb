@@ -688,7 +688,7 @@ Public Class User_GroupInfo
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function CheckHaveRun() As String
-        Return Me.UpdateString(Me.GetOnlyidAnd(), "", True, True)
+        Return Me.UpdateString(Me.GetOnlyId(), "", True, True)
     End Function
     ''' <summary>
     ''' 如果不存在插入的语句

@@ -520,7 +520,7 @@ Public Class Vip_Lw_ItemsInfo
 
 #Region "获得CheckHaveRun.."
     Public Function CheckHaveRun() As String
-        CheckHaveRun = UpdateString(GetOnlyidAnd, "")
+        CheckHaveRun = UpdateString(GetOnlyId, "")
     End Function
 
     Public Function CheckNoHaveRun() As String

@@ -535,9 +535,9 @@ Public Class Vip_Lw_ListsInfo
     End Function
 
     Public Function CheckHaveRun() As String
-        ' Two string arguments bind to the (sWhereFieldList, sNoUpDate) overload, so the rendered
-        ' key condition is passed as the where-field list.
-        Return UpdateString(GetOnlyidAnd(), "")
+        ' Two string arguments bind to the (sWhereFieldList, sNoUpDate) overload, so the
+        ' key field list is passed as the where-field list.
+        Return UpdateString(GetOnlyId(), "")
     End Function
     Public Function CheckNoHaveRun() As String
         ' Two string arguments bind to the (sOnlyidList, sNoInsert) overload, with the key field

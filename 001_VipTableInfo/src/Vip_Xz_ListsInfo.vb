@@ -464,7 +464,7 @@ Public Class Vip_Xz_ListsInfo
     Public Function CheckHaveRun() As String
         ' This builds an update filtered on the GetOnlyId fields, with the stamp and onlyid
         ' refreshed first.
-        Return Me.UpdateString(GetOnlyidAnd(), "", True, True)
+        Return Me.UpdateString(GetOnlyId(), "", True, True)
     End Function
     Public Function CheckNoHaveRun() As String
         ' This builds an insert with the GetOnlyId list, with the stamp and onlyid refreshed

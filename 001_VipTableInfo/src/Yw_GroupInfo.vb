@@ -680,7 +680,7 @@ Public Class Yw_GroupInfo
     Public Function CheckHaveRun() As String
         ' Matches on the key fields, and refreshes chgdate, chgtime and onlyid before building the
         ' update.
-        Return UpdateString(GetOnlyidAnd(), "", True)
+        Return UpdateString(GetOnlyId(), "", True)
     End Function
     ' insert 语句  如果没有记录 的操作
     Public Function CheckNoHaveRun() As String

@@ -702,7 +702,7 @@ Public Class Yw_ItemsInfo
     ''' </summary>
     Public Function CheckHaveRun() As String
         '当前信息值在数据库内已经存在,变更为信息值的更新码,用于更新
-        Return UpdateString(GetOnlyidAnd(), "", True, True)
+        Return UpdateString(GetOnlyId(), "", True, True)
     End Function
 
     ''' <summary>

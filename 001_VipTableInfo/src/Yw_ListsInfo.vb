@@ -1401,7 +1401,7 @@ Imports System.IO
     ''' 每个表都有可能。<br>
     ''' </span>
     Public Function CheckHaveRun() As String
-        Return Me.UpdateString(Me.GetOnlyidAnd, "", True, True)
+        Return Me.UpdateString(Me.GetOnlyId, "", True, True)
     End Function
 
     ''' <summary>

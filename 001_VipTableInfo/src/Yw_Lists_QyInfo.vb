@@ -447,7 +447,7 @@ Public Class Yw_Lists_QyInfo
         Return "Select Top 1 'Y' from  " & Me.TableName() & " Where " & GetOnlyidAnd()
     End Function
     Public Function CheckHaveRun() As String
-        Return Me.UpdateString(GetOnlyidAnd, "")
+        Return Me.UpdateString(GetOnlyId, "")
     End Function
     Public Function CheckNoHaveRun() As String
         Return Me.InsertString(Me.GetOnlyId, "")

@@ -546,8 +546,8 @@
     End Function
     Public Function CheckHaveRun() As String
         ' This resolves to the UpdateString(sWhereFieldList, sNoUpDate, ...) overload, passing the
-        ' key condition and no excluded fields.
-        Return UpdateString(GetOnlyidAnd(), "", True, True)
+        ' key field list and no excluded fields.
+        Return UpdateString(GetOnlyId(), "", True, True)
     End Function
     Public Function CheckNoHaveRun() As String
         ' This resolves to the InsertString(sOnlyidList, sNoInsert, ...) overload with

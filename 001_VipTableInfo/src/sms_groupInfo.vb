@@ -464,7 +464,7 @@ Public Class sms_groupInfo
 
 
     Public Function CheckHaveRun() As String
-        Return UpdateString(GetOnlyidAnd(), "")
+        Return UpdateString(GetOnlyId(), "")
     End Function
     Public Function CheckNoHaveRun() As String
         Return InsertString(GetOnlyId(), "")

@@ -610,9 +610,9 @@ Public Class sms_modeInfo
     ''' <remarks></remarks>
     Public Function CheckHaveRun() As String
 
-        ' This call resolves to the two-string overload. The condition text from GetOnlyidAnd goes
+        ' This call resolves to the two-string overload. The key field list from GetOnlyId goes
         ' in as sWhereFieldList, with no update mode and no direct where clause.
-        Return UpdateString(GetOnlyidAnd, "", True, True)
+        Return UpdateString(GetOnlyId, "", True, True)
     End Function
     ''' <summary>
     ''' 返回没有写入行的语句，即原来没有的数据

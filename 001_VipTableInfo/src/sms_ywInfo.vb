@@ -528,7 +528,7 @@ Public Class sms_ywInfo
     ''' SQL.
     ''' </summary>
     Public Function CheckHaveRun() As String
-        Return UpdateString(GetOnlyidAnd(), "", True, True)
+        Return UpdateString(GetOnlyId(), "", True, True)
     End Function
     ''' <summary>
     ''' Like InsertString, this restamps chgdate and chgtime and rebuilds onlyid before building the

@@ -616,8 +616,8 @@
 #Region "CheckHaveRun 判断后运行"
     Public Function CheckHaveRun() As String
         ' With two string arguments this resolves to the shorter UpdateString overload, so the
-        ' pid/id condition from GetOnlyidAnd becomes sWhereFieldList and nothing is excluded.
-        Return Me.UpdateString(Me.GetOnlyidAnd, "")
+        ' pid/id field list from GetOnlyId becomes sWhereFieldList and nothing is excluded.
+        Return Me.UpdateString(Me.GetOnlyId, "")
     End Function
 #End Region
 

@@ -437,7 +437,7 @@ Public Class vip_pq_backInfo
         Return "Select Top 1 'Y' from  " + TableName() + " Where " + GetOnlyidAnd()
     End Function
     Public Function CheckHaveRun() As String
-        Return UpdateString(GetOnlyidAnd, "")
+        Return UpdateString(GetOnlyId, "")
     End Function
     Public Function CheckNoHaveRun() As String
         Return InsertString(GetOnlyId, "")

@@ -605,8 +605,8 @@ Public Class yw_dpjeyhInfo
     End Function
     Public Function CheckHaveRun() As String
         ' Two string arguments bind to the overload that takes sWhereFieldList and sNoUpDate, so
-        ' the text from GetOnlyidAnd is passed as sWhereFieldList.
-        Return UpdateString(GetOnlyidAnd, "")
+        ' the field list from GetOnlyId is passed as sWhereFieldList.
+        Return UpdateString(GetOnlyId, "")
     End Function
     Public Function CheckNoHaveRun() As String
         ' Two string arguments bind to the first InsertString overload, so the id list arrives as

@@ -517,7 +517,7 @@ Public Class yw_dpsljfInfo
     End Function
     Public Function CheckHaveRun() As String
         ' Update keyed on the onlyid fields, stamping the date and rebuilding onlyid first.
-        Return UpdateString(GetOnlyidAnd(), "", True, True)
+        Return UpdateString(GetOnlyId(), "", True, True)
     End Function
     Public Function CheckNoHaveRun() As String
         ' Insert using the key field list, stamping the date and rebuilding onlyid first.

@@ -282,7 +282,7 @@ Partial Public Class yw_dxmodInfo
     End Function
     Public Function CheckHaveRun() As String
 
-        Return UpdateString(GetOnlyidAnd(), "")
+        Return UpdateString(GetOnlyId(), "")
 
     End Function
     Public Function CheckNoHaveRun() As String

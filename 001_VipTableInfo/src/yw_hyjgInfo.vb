@@ -470,7 +470,7 @@ End Function
     End Function
 
     Public Function CheckHaveRun() As String
-        Return UpdateString(GetOnlyidAnd(), "", True, True)
+        Return UpdateString(GetOnlyId(), "", True, True)
     End Function
 
     Public Function CheckNoHaveRun() As String

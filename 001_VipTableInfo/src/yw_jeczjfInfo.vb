@@ -714,8 +714,8 @@ Public Class yw_jeczjfInfo
 #Region "修改已存在的记录"
     Public Function CheckHaveRun() As String
         ' With two string arguments this binds to the second UpdateString overload. The key
-        ' condition becomes sWhereFieldList and no field is excluded from the update.
-        Return UpdateString(GetOnlyidAnd, "")
+        ' field list becomes sWhereFieldList and no field is excluded from the update.
+        Return UpdateString(GetOnlyId, "")
     End Function
 #End Region
 

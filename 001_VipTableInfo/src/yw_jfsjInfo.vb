@@ -573,7 +573,7 @@ Public Class yw_jfsjInfo
     End Function
     Public Function CheckHaveRun() As String
         ' Update keyed on the onlyid fields, with stamp and onlyid refreshed first.
-        Return UpdateString(GetOnlyidAnd(), "", True, True)
+        Return UpdateString(GetOnlyId(), "", True, True)
     End Function
     Public Function CheckNoHaveRun() As String
         ' Insert using the same key fields, with stamp and onlyid refreshed first.

@@ -623,9 +623,9 @@ End Sub
 
 #Region "  检查有的话就更新，没有就插入      "
     Public Function CheckHaveRun() As String
-        ' Returns only the update statement, with the key condition text passed as the where-field
+        ' Returns only the update statement, with the key field list passed as the where-field
         ' list. No existence check runs here.
-        Return UpdateString(GetOnlyidAnd(), "", True, True)
+        Return UpdateString(GetOnlyId(), "", True, True)
     End Function
 #End Region
 

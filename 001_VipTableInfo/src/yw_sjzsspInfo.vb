@@ -615,7 +615,7 @@ Public Class yw_sjzsspInfo
     ''' 检查自己存在时的执行语句.
     ''' </summary>
     Public Function CheckHaveRun() As String
-        Return UpdateString(GetOnlyidAnd(), "")
+        Return UpdateString(GetOnlyId(), "")
     End Function
     ''' <summary>
     ''' 检查自己不存在时的执行语句.
