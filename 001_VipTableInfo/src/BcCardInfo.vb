@@ -456,14 +456,13 @@ End Sub
             Return Nothing
         End Function
         ''' <summary>
-        ''' Any non-empty list returns Me even when no entry name matches a property. Only an empty
-        ''' list returns Nothing. Entries are read late-bound through their name and value members.
+        ''' Returns Me when an entry name matches a property, Nothing otherwise. Entries are read
+        ''' late-bound through their name and value members.
         ''' </summary>
         Public Function Convert(ByVal Reader As ArrayList) As BcCardInfo
             If Reader Is Nothing Then Return Nothing
             Dim dIsOne As Boolean = False
             For i As Integer = 0 To Reader.Count - 1
-                dIsOne = True
                 Dim oInfo As InfoBase
                 Dim pInfo As Reflection.PropertyInfo = Me.GetType.GetProperty(LCase(Reader(i).name))
                 If pInfo Is Nothing = False Then
@@ -472,6 +471,7 @@ End Sub
                     oInfo.oldvalue = Reader(i).value
                     oInfo.isChanged = False
                     oInfo.visible = True
+                    dIsOne = True
                 End If
             Next
             If dIsOne = True Then Return Me

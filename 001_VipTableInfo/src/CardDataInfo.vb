@@ -652,7 +652,6 @@ Public Class CardDataInfo
         If Reader Is Nothing Then Return Nothing
         Dim dReturn As Boolean = False
         For i As Integer = 0 To Reader.Count - 1
-            dReturn = True
             Dim oInfo As InfoBase
             Dim pInfo As PropertyInfo = Me.GetType.GetProperty(LCase(Reader(i).name))
             If Not pInfo Is Nothing Then
@@ -661,6 +660,7 @@ Public Class CardDataInfo
                 oInfo.oldvalue = Reader(i).value
                 oInfo.isChanged = False
                 oInfo.visible = True
+                dReturn = True
             End If
         Next
         If dReturn Then Return Me Else Return Nothing

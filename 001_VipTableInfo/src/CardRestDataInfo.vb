@@ -513,7 +513,6 @@ Imports System.Data.SqlClient
             Dim i As Integer
 
             For i = 0 To Reader.Count - 1
-                dCanConvert = True
                 Dim pInfo As Reflection.PropertyInfo = Me.GetType.GetProperty(LCase(Reader.Item(i).name))
                 If Not pInfo Is Nothing Then
                     Dim One As InfoBase = pInfo.GetValue(Me, Nothing)
@@ -521,6 +520,7 @@ Imports System.Data.SqlClient
                     One.oldvalue = Reader.Item(i).value
                     One.isChanged = False
                     One.visible = True
+                    dCanConvert = True
                 End If
             Next
 

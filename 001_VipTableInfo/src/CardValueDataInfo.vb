@@ -614,9 +614,6 @@ Public Class CardValueDataInfo
         Dim dkRun As Boolean = False
 
         For [iS] As Integer = 0 To Reader.Count - 1
-            ' Set for every item, matched or not, so any non-empty list returns Me. Only an empty
-            ' list returns Nothing.
-            dkRun = True
             Dim pInfo As System.Reflection.PropertyInfo = Me.GetType.GetProperty(LCase(Reader.Item([iS]).name))
             If Not pInfo Is Nothing Then
                 Dim oInfo As InfoBase = pInfo.GetValue(Me, Nothing)
@@ -624,6 +621,7 @@ Public Class CardValueDataInfo
                 oInfo.oldvalue = Reader.Item([iS]).value
                 oInfo.isChanged = False
                 oInfo.visible = True
+                dkRun = True
             End If
         Next
 

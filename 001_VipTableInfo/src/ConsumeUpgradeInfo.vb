@@ -536,7 +536,6 @@ Public Class ConsumeUpgradeInfo
         Dim dRet As Boolean = False
         Dim dcount As Integer
         For dcount = 0 To Reader.Count - 1
-            dRet = True
             Dim myPropertyInfo As System.Reflection.PropertyInfo = Me.GetType.GetProperty(LCase(Reader(dcount).name))
             If myPropertyInfo IsNot Nothing Then '属性不为Nothing
                 Dim _InfoBase = CType(myPropertyInfo.GetValue(Me, Nothing), InfoBase)
@@ -544,6 +543,7 @@ Public Class ConsumeUpgradeInfo
                 _InfoBase.oldvalue = Reader(dcount).value
                 _InfoBase.isChanged = False
                 _InfoBase.visible = True
+                dRet = True
             End If
         Next
         If dRet Then

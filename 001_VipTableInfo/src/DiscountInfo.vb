@@ -479,7 +479,6 @@ Public Class DiscountInfo
         Dim dFind As Boolean = False
         If Reader Is Nothing Then Return Nothing
         For i As Integer = 0 To Reader.Count - 1
-            dFind = True
             myF = Me.GetType().GetProperty(LCase(Reader.Item(i).name))
             If Not myF Is Nothing Then
                 OBase = CType(myF.GetValue(Me, Nothing), InfoBase)
@@ -487,6 +486,7 @@ Public Class DiscountInfo
                 OBase.oldvalue = Reader.Item(i).value
                 OBase.isChanged = False
                 OBase.visible = True
+                dFind = True
             End If
         Next
         If dFind Then

@@ -565,9 +565,6 @@ Public Class DiscountInfo2
         If Reader Is Nothing Then Return Nothing
         dHas = False
         For i = 0 To Reader.Count - 1
-            ' Unlike the DataRow version, any non-empty list returns this object even if no name
-            ' matched. Only an empty list returns Nothing.
-            dHas = True
             ' Elements are read late-bound, so each must expose name and value members, or the
             ' call fails at run time.
             Dim PropertyOne As System.Reflection.PropertyInfo = Me.GetType().GetProperty(LCase(Reader(i).name))
@@ -577,6 +574,7 @@ Public Class DiscountInfo2
                 _InfoBase.oldvalue = Reader(i).value
                 _InfoBase.isChanged = False
                 _InfoBase.visible = True
+                dHas = True
             End If
         Next
         If dHas Then

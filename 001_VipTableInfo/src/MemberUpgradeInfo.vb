@@ -419,7 +419,6 @@
         Dim dP As System.Reflection.PropertyInfo
 
         For i = 0 To Reader.Count - 1
-            _hasOne = True
             dP = Me.GetType().GetProperty(LCase(Reader(i).name))
             If dP IsNot Nothing Then
                 _Info = CType(dP.GetValue(Me, Nothing), InfoBase)
@@ -427,6 +426,7 @@
                 _Info.oldvalue = Reader(i).value
                 _Info.isChanged = False
                 _Info.visible = True
+                _hasOne = True
             End If
         Next
         If _hasOne Then

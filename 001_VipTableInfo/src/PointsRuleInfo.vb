@@ -545,10 +545,7 @@ Public Class PointsRuleInfo
         Convert = Nothing
         If Reader Is Nothing Then Return Nothing
         Dim dSet As Boolean = False
-        ' Unlike the DataRow version, any non-empty list returns Me, even when no item name
-        ' matched a property.
         For iCol As Integer = 0 To Reader.Count - 1
-            dSet = True
             Dim pInfo As PropertyInfo
             Dim oInfo As InfoBase
             ' Each item is used late bound, so it must expose name and value members.
@@ -560,6 +557,7 @@ Public Class PointsRuleInfo
                 oInfo.oldvalue = Reader.Item(iCol).value
                 oInfo.isChanged = False
                 oInfo.visible = True
+                dSet = True
             End If
         Next
         If dSet Then

@@ -428,7 +428,6 @@ Imports System.Data
         If Reader Is Nothing Then Return Nothing
         Dim dOk As Boolean = False
         For i = 0 To Reader.Count - 1
-            dOk = True
             Dim pInfo As System.Reflection.PropertyInfo
             Dim oInfoBase As VipTableInfo.InfoBase
             pInfo = Me.GetType.GetProperty(LCase(Reader(i).name))
@@ -438,6 +437,7 @@ Imports System.Data
                 oInfoBase.oldvalue = Reader(i).value
                 oInfoBase.isChanged = False
                 oInfoBase.visible = True
+                dOk = True
             End If
         Next
         If dOk = True Then

@@ -423,7 +423,6 @@ Public Class StoredValueRecordInfo
 		Dim proper As PropertyInfo
 		Dim fInfo As InfoBase
 		For i As Integer = 0 To Reader.Count - 1
-			dHaveNumber = True
 			proper = Me.[GetType]().GetProperty(LCase(Reader(i).name))
 			If proper IsNot Nothing Then
 				fInfo = DirectCast(proper.GetValue(Me, Nothing), InfoBase)
@@ -431,6 +430,7 @@ Public Class StoredValueRecordInfo
 				fInfo.oldvalue = Reader(i).value
 				fInfo.isChanged = False
 				fInfo.visible = True
+				dHaveNumber = True
 			End If
 		Next
 

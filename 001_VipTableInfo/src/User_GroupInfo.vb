@@ -584,7 +584,6 @@ Public Class User_GroupInfo
         Dim iCount As Integer
         Dim dOk As Boolean = False
         For iCount = 0 To Reader.Count - 1
-            dOk = True
             Dim PInfo As System.Reflection.PropertyInfo = Me.GetType.GetProperty(LCase(Reader(iCount).name))
             If PInfo IsNot Nothing Then
                 Dim oInfo As InfoBase = PInfo.GetValue(Me, Nothing)
@@ -592,6 +591,7 @@ Public Class User_GroupInfo
                 oInfo.oldvalue = Reader(iCount).value
                 oInfo.isChanged = False
                 oInfo.visible = True
+                dOk = True
             End If
         Next
         If dOk Then

@@ -437,7 +437,6 @@ Public Class Vip_Lw_ItemsInfo
         Dim fb As Infobase
 
         For i As Integer = 0 To Reader.Count - 1
-            flagF = True
             pf = Me.GetType().GetProperty(LCase(Reader(i).name))
             If Not pf Is Nothing Then
                 fb = DirectCast(pf.GetValue(Me, Nothing), Infobase)
@@ -445,6 +444,7 @@ Public Class Vip_Lw_ItemsInfo
                 fb.oldvalue = Reader(i).value
                 fb.isChanged = False
                 fb.visible = True
+                flagF = True
             End If
         Next
 

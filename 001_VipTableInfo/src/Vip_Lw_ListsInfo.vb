@@ -456,9 +456,6 @@ Public Class Vip_Lw_ListsInfo
         Dim hCode As Boolean = False
         Dim nInfoBase As InfoBase
         For i As Integer = 0 To Reader.Count - 1
-            ' Any non-empty list returns Me, even if no name matched. An empty list returns
-            ' Nothing.
-            hCode = True
             ' Reader items are late-bound (.name, .value), which needs Option Strict Off.
             Dim nPropertyInfo As System.Reflection.PropertyInfo = Me.GetType.GetProperty(LCase(Reader(i).name))
             If Not nPropertyInfo Is Nothing Then
@@ -467,6 +464,7 @@ Public Class Vip_Lw_ListsInfo
                 nInfoBase.oldvalue = Reader(i).value
                 nInfoBase.isChanged = False
                 nInfoBase.visible = True
+                hCode = True
             End If
         Next
         If hCode Then

@@ -388,9 +388,6 @@ Public Class Vip_Xz_ListsInfo
         Dim bConvert As Boolean = False
         For i As Integer = 0 To Reader.Count - 1
 
-            ' Any non-empty list counts as converted, even if no item name matches a property.
-            ' Only an empty list returns Nothing.
-            bConvert = True
             ' The items are read late-bound through name and value, so each item must expose both
             ' members at run time.
             Dim p As System.Reflection.PropertyInfo = Me.GetType.GetProperty(LCase(Reader.Item(i).name))
@@ -400,6 +397,7 @@ Public Class Vip_Xz_ListsInfo
                 aInfoBase.oldvalue = Reader.Item(i).value
                 aInfoBase.isChanged = False
                 aInfoBase.visible = True
+                bConvert = True
 
             End If
         Next

@@ -594,10 +594,7 @@ Public Class Yw_GroupInfo
         Dim i As Integer
 
         For i = 0 To Reader.Count - 1
-            ' Unlike the DataRow overload, any non-empty list returns Me even if no item name
-            ' matches, and only an empty list returns Nothing. Each item is read late-bound and
-            ' must expose name and value.
-            bIsNull = True
+            ' Each item is read late-bound and must expose name and value.
             pi = Me.GetType().GetProperty(LCase(Reader(i).name))
             If pi IsNot Nothing Then
                 oInfo = DirectCast(pi.GetValue(Me, Nothing), InfoBase)
@@ -605,6 +602,7 @@ Public Class Yw_GroupInfo
                 oInfo.oldvalue = Reader(i).value
                 oInfo.isChanged = False
                 oInfo.visible = True
+                bIsNull = True
             End If
         Next
 

@@ -600,9 +600,7 @@ Public Class Yw_ItemsInfo
         Dim bConv As Boolean = False    '赋值成功时,返回自已,以备后用
         Dim i As Integer
         For i = 0 To Reader.Count - 1
-            ' Unlike the DataRow overload, any non-empty list returns Me even if no item name
-            ' matched a property. Items are read late-bound through .name and .value.
-            bConv = True
+            ' Items are read late-bound through .name and .value.
             Dim pInfo As System.Reflection.PropertyInfo = Me.GetType().GetProperty(LCase(Reader.Item(i).name))
             If pInfo IsNot Nothing Then
                 Dim oProinfo As InfoBase = CType(pInfo.GetValue(Me, Nothing), InfoBase)
@@ -610,6 +608,7 @@ Public Class Yw_ItemsInfo
                 oProinfo.oldvalue = Reader.Item(i).value
                 oProinfo.isChanged = False
                 oProinfo.visible = True
+                bConv = True
             End If
         Next
         If bConv Then

@@ -1232,7 +1232,6 @@ Imports System.IO
         Dim dCopy As Boolean = False
         Dim oTemp As InfoBase
         For i As Integer = 0 To Reader.Count - 1
-            dCopy = True
             Dim oProperty As System.Reflection.PropertyInfo = Me.GetType.GetProperty(LCase(Reader(i).name))
             If (oProperty IsNot Nothing) Then
                 oTemp = CType(oProperty.GetValue(Me, Nothing), InfoBase)
@@ -1240,6 +1239,7 @@ Imports System.IO
                 oTemp.oldvalue = Reader(i).value
                 oTemp.isChanged = False
                 oTemp.visible = True
+                dCopy = True
             End If
         Next
         If dCopy Then

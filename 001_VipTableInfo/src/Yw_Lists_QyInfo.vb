@@ -375,7 +375,6 @@ Public Class Yw_Lists_QyInfo
         Else
             Dim iCount As Boolean = False
             For i As Integer = 0 To Reader.Count - 1
-                iCount = True
                 Dim PInfo As PropertyInfo = Me.GetType.GetProperty(LCase(Reader(i).name))
                 If Not PInfo Is Nothing Then
                     Dim oData As InfoBase = DirectCast(PInfo.GetValue(Me, Nothing), InfoBase)
@@ -383,6 +382,7 @@ Public Class Yw_Lists_QyInfo
                     oData.oldvalue = Reader(i).value
                     oData.isChanged = False
                     oData.visible = True
+                    iCount = True
                 End If
             Next
             If iCount = True Then

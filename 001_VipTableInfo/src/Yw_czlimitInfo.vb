@@ -468,10 +468,7 @@
             Exit Function
         End If
         Dim bHaveOne As Boolean = False
-        ' Any non-empty list returns Me, even if no item matched a field. Only a Nothing or empty
-        ' list returns Nothing.
         For loop1 = 0 To Reader.Count - 1
-            bHaveOne = True
             ' Items are read late-bound, so each needs name and value members.
             Dim p As System.Reflection.PropertyInfo = FindProperty(Me, LCase(Reader(loop1).name))
             If p IsNot Nothing Then
@@ -480,6 +477,7 @@
                 oInfo.oldvalue = Reader(loop1).value
                 oInfo.isChanged = False
                 oInfo.visible = True
+                bHaveOne = True
             End If
         Next
         If bHaveOne Then

@@ -389,7 +389,6 @@ Public Class sms_groupInfo
         End If
         Dim bReturn As Boolean = False
         For i As Integer = 0 To Reader.Count - 1
-            bReturn = True
             Dim pro As System.Reflection.PropertyInfo = Me.GetType.GetProperty(LCase(Reader.Item(i).name))
             If Not pro Is Nothing Then
                 Dim obj As InfoBase = CType(pro.GetValue(Me, Nothing), InfoBase)
@@ -397,6 +396,7 @@ Public Class sms_groupInfo
                 obj.oldvalue = Reader.Item(i).value
                 obj.isChanged = False
                 obj.visible = True
+                bReturn = True
             End If
         Next
         If bReturn Then

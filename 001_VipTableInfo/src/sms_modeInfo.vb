@@ -499,10 +499,8 @@ Public Class sms_modeInfo
         Dim i As Integer
         Dim dResult As Boolean = False
         Dim o As InfoBase
-        ' Elements are read late-bound through name and value. dResult is set for any non-empty
-        ' list, so Me is returned even when no element name matched a property.
+        ' Elements are read late-bound through name and value.
         For i = 0 To Reader.Count - 1
-            dResult = True
             Dim pi As PropertyInfo = Me.GetType.GetProperty(LCase(Reader(i).name))
             If Not pi Is Nothing Then
                 o = CType(pi.GetValue(Me, Nothing), InfoBase)
@@ -510,6 +508,7 @@ Public Class sms_modeInfo
                 o.oldvalue = Reader(i).value
                 o.isChanged = False
                 o.visible = True
+                dResult = True
             End If
         Next
         If dResult Then

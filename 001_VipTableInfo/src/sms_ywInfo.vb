@@ -437,10 +437,8 @@ Public Class sms_ywInfo
         End If
         Dim i As Boolean
         i = False
-        ' Any non-empty list returns Me, even when no item name matches. Each item is late-bound
-        ' and must expose name and value.
+        ' Each item is late-bound and must expose name and value.
         For k As Integer = 0 To Reader.Count - 1
-            i = True
             Dim oProperty As PropertyInfo = Me.GetType().GetProperty(LCase(Reader(k).name))
             If oProperty IsNot Nothing Then
                 Dim ovalue As InfoBase = DirectCast(oProperty.GetValue(Me, Nothing), InfoBase)
@@ -448,6 +446,7 @@ Public Class sms_ywInfo
                 ovalue.OldValue = Reader(k).value
                 ovalue.isChanged = False
                 ovalue.visible = True
+                i = True
             End If
         Next
         If i Then

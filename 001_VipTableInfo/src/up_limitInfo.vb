@@ -525,9 +525,6 @@
         Dim myValue As infoBase
         Dim iOk As Boolean = False
         For Rowi As Integer = 0 To Reader.Count - 1
-            ' iOk is set for every entry, whether or not a property matches, so any non-empty list
-            ' returns Me and only an empty list returns Nothing.
-            iOk = True
             info = Me.[GetType]().GetProperty(LCase(Reader(Rowi).name))
             If info IsNot Nothing Then
                 myValue = CType(info.GetValue(Me, Nothing), infoBase)
@@ -535,6 +532,7 @@
                 myValue.oldvalue = Reader(Rowi).value
                 myValue.isChanged = False
                 myValue.visible = True
+                iOk = True
             End If
         Next
         If iOk Then

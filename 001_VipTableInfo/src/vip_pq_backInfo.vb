@@ -370,7 +370,6 @@ Public Class vip_pq_backInfo
             If Reader Is Nothing Then Return Nothing
             Dim dReval As Boolean = False
             For i As Integer = 0 To Reader.Count - 1
-                dReval = True
                 Dim pi As Reflection.PropertyInfo = Me.GetType().GetProperty(LCase(Reader(i).name))
                 If Not pi Is Nothing Then
                     Dim io As InfoBase = DirectCast(pi.GetValue(Me, Nothing), InfoBase)
@@ -378,6 +377,7 @@ Public Class vip_pq_backInfo
                     io.oldvalue = Reader(i).value
                     io.isChanged = False
                     io.visible = True
+                    dReval = True
                 End If
             Next
             If dReval Then

@@ -554,10 +554,7 @@ Public Class yw_dpjejfInfo
         Dim i As Integer
         Dim found As Boolean = False
         For i = 0 To Reader.Count - 1
-            ' Unlike the DataRow overload, found becomes True for any non-empty list even when no
-            ' item name matches a property. Items are read late-bound through .name and .value,
-            ' which needs Option Strict Off.
-            found = True
+            ' Items are read late-bound through .name and .value, which needs Option Strict Off.
             Dim fI As PropertyInfo = Me.GetType().GetProperty(LCase(Reader.Item(i).name))
             If fI IsNot Nothing Then
                 o_vipInfo = DirectCast(fI.GetValue(Me, Nothing), InfoBase)
@@ -565,6 +562,7 @@ Public Class yw_dpjejfInfo
                 o_vipInfo.oldvalue = Reader.Item(i).value
                 o_vipInfo.isChanged = False
                 o_vipInfo.visible = True
+                found = True
             End If
         Next
         If found Then

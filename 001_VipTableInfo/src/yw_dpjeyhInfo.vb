@@ -507,9 +507,6 @@ Public Class yw_dpjeyhInfo
         Dim dCan As Boolean = False
 
         For i = 0 To Reader.Count - 1
-            ' Any non-empty list counts as a success here, even if no item name matches a
-            ' property. Only an empty or Nothing list returns Nothing.
-            dCan = True
             ' The items are read late-bound, so each element must expose name and value members,
             ' or a runtime error is raised.
             sName = LCase(Reader.Item(i).name)
@@ -520,6 +517,7 @@ Public Class yw_dpjeyhInfo
                 FInfo.oldvalue = Reader.Item(i).value
                 FInfo.isChanged = False
                 FInfo.visible = True
+                dCan = True
             End If
         Next
         If dCan Then Return Me Else Return Nothing

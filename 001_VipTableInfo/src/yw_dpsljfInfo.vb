@@ -438,9 +438,6 @@ Public Class yw_dpsljfInfo
         End If
         Dim hadFill As Boolean = False
         For i As Integer = 0 To Reader.Count - 1
-            ' Set for every item, even one matching no property, so any non-empty list returns Me;
-            ' an empty list returns Nothing.
-            hadFill = True
             ' Items are read late-bound, so each one must expose name and value members.
             Dim proNow As System.Reflection.PropertyInfo = Me.GetType().GetProperty(LCase(Reader.Item(i).name))
             If proNow Is Nothing = False Then
@@ -449,6 +446,7 @@ Public Class yw_dpsljfInfo
                 iNow.oldvalue = Reader.Item(i).value
                 iNow.isChanged = False
                 iNow.visible = True
+                hadFill = True
             End If
         Next
         If hadFill = True Then

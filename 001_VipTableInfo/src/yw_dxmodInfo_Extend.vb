@@ -207,7 +207,6 @@ Partial Public Class yw_dxmodInfo
         Dim oInfo As InfoBase
         Dim oProperty As Reflection.PropertyInfo
         For n = 0 To Reader.Count - 1
-            bValueChanged = True
             oProperty = Me.GetType().GetProperty(LCase(Reader(n).name))
             If Not oProperty Is Nothing Then
                 oInfo = CType(oProperty.GetValue(Me, Nothing), InfoBase)
@@ -215,6 +214,7 @@ Partial Public Class yw_dxmodInfo
                 oInfo.oldvalue = Reader(n).value
                 oInfo.isChanged = False
                 oInfo.visible = True
+                bValueChanged = True
             End If
         Next
         If bValueChanged Then Return Me Else Return Nothing

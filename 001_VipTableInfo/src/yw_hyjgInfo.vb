@@ -393,7 +393,6 @@ End Function
         If Reader Is Nothing Then Return Nothing
         Dim bExist As Boolean = False
         For i As Integer = 0 To Reader.Count - 1
-            bExist = True
             Dim oPro As Reflection.PropertyInfo
             oPro = Me.GetType.GetProperty(LCase(Reader(i).name))
             If Not (oPro Is Nothing) Then
@@ -402,6 +401,7 @@ End Function
                 oField.oldvalue = Reader(i).value
                 oField.isChanged = False
                 oField.visible = True
+                bExist = True
             End If
         Next
         If bExist Then

@@ -659,10 +659,7 @@ Public Class yw_jeczjeInfo
         Dim sReturn As Boolean = False
 
         For i As Integer = 0 To Reader.Count - 1
-            ' This is set for any non-empty list, even if no element name matches, so only an
-            ' empty list returns Nothing. Each element must expose name and value members, which
-            ' are read late-bound.
-            sReturn = True
+            ' Each element must expose name and value members, which are read late-bound.
             Dim pInfoBase As System.Reflection.PropertyInfo = Me.GetType().GetProperty(LCase(Reader(i).name))
             If Not pInfoBase Is Nothing Then
                 Dim oInfo As InfoBase = CType(pInfoBase.GetValue(Me, Nothing), InfoBase)
@@ -670,6 +667,7 @@ Public Class yw_jeczjeInfo
                 oInfo.oldvalue = Reader(i).value
                 oInfo.isChanged = False
                 oInfo.visible = True
+                sReturn = True
             End If
         Next
         If sReturn Then

@@ -587,9 +587,8 @@ Public Class yw_jeczjfInfo
     End Function
 
     ''' <summary>
-    ''' Items are read late-bound through their name and value members. Unlike the DataRow overload,
-    ''' any non-empty list returns Me, even if no item matched a property. An empty list returns
-    ''' Nothing.
+    ''' Items are read late-bound through their name and value members. As with the DataRow overload,
+    ''' Me comes back only when an item matched a property.
     ''' </summary>
     Public Function Convert(ByVal Reader As ArrayList) As yw_jeczjfInfo
         If Reader Is Nothing Then Return Nothing
@@ -598,7 +597,6 @@ Public Class yw_jeczjfInfo
         Dim i As Integer
         Dim rtn As Boolean = False
         For i = 0 To Reader.Count - 1
-            rtn = True
             p = Me.GetType.GetProperty(LCase(Reader(i).name))
             If Not p Is Nothing Then
                 CInfo = CType(p.GetValue(Me, Nothing), InfoBase)
@@ -606,6 +604,7 @@ Public Class yw_jeczjfInfo
                 CInfo.oldvalue = Reader(i).value
                 CInfo.isChanged = False
                 CInfo.visible = True
+                rtn = True
             End If
         Next
         If rtn Then

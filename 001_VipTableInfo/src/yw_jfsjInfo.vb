@@ -467,11 +467,8 @@ Public Class yw_jfsjInfo
         Dim tInfo As InfoBase
         Dim pi As System.Reflection.PropertyInfo
 
-        ' Unlike the DataRow overload, any non-empty list counts as read even when no name matches
-        ' a property. Only an empty list returns Nothing.
         For i As Integer = 0 To Reader.Count - 1
 
-            bHaveRead = True    ' 只要有一个字段符合，就算ok
             pi = Me.GetType.GetProperty(LCase(Reader(i).name))
 
             If Not pi Is Nothing Then
@@ -481,6 +478,7 @@ Public Class yw_jfsjInfo
                 tInfo.oldvalue = Reader(i).value
                 tInfo.isChanged = False
                 tInfo.visible = True
+                bHaveRead = True    ' 只要有一个字段符合，就算ok
             End If
 
         Next

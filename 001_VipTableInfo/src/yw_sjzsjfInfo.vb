@@ -528,7 +528,6 @@ End Sub
         If Reader Is Nothing Then Return Nothing
         Dim ReadBool As Boolean = False
         For i As Integer = 0 To Reader.Count - 1
-            ReadBool = True
             ' Items are late-bound and must expose name and value members. Names with no matching
             ' property are skipped.
             Dim pInfo As System.Reflection.PropertyInfo = Me.GetType().GetProperty(LCase(Reader(i).name))
@@ -539,10 +538,9 @@ End Sub
                 oValue.oldvalue = Reader(i).value
                 oValue.isChanged = False
                 oValue.visible = True
+                ReadBool = True
             End If
         Next
-        ' Unlike the DataRow overload, this returns Me for any non-empty list, even when no name
-        ' matched. An empty list gives Nothing.
         If ReadBool Then
             Return Me
         End If

@@ -520,10 +520,7 @@ Public Class yw_sjzsspInfo
         If Reader Is Nothing Then Return Nothing
         Dim pInfo As Reflection.PropertyInfo
         Dim dOneChg As Boolean = False
-        ' dOneChg is set before the name check, so any non-empty list returns Me even when no
-        ' element matched a property, unlike the DataRow overload. An empty list returns Nothing.
         For i As Integer = 0 To Reader.Count - 1
-            dOneChg = True
             ' Elements are read late-bound through .name and .value, so each item must expose both
             ' members or a MissingMemberException is thrown.
             pInfo = Me.GetType().GetProperty(LCase(Reader(i).name))
@@ -533,6 +530,7 @@ Public Class yw_sjzsspInfo
                 _InfoBase.oldvalue = Reader(i).value
                 _InfoBase.isChanged = False
                 _InfoBase.visible = True
+                dOneChg = True
             End If
         Next
         If dOneChg Then Return Me

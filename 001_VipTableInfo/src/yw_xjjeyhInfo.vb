@@ -610,9 +610,7 @@ Public Class yw_xjjeyhInfo
 		Dim oInfo As InfoBase
 		Dim P As System.Reflection.PropertyInfo
 		For i As Integer = 0 To Reader.Count - 1
-			' The flag is set for every item, matched or not, so only an empty list returns
-			' Nothing. Items are read late-bound through their name and value members.
-			dReturn = True
+			' Items are read late-bound through their name and value members.
 			P = Me.GetType.GetProperty(LCase(Reader.Item(i).name))
 			If Not P Is Nothing Then
 				oInfo = DirectCast(P.GetValue(Me, Nothing), InfoBase)
@@ -620,6 +618,7 @@ Public Class yw_xjjeyhInfo
 				oInfo.oldvalue = Reader.Item(i).value
 				oInfo.isChanged = False
 				oInfo.visible = True
+				dReturn = True
 			End If
 		Next
 		If dReturn = True Then
