@@ -224,8 +224,9 @@ End Property
 
 
     Public Sub SetDateTime()
-        _chgdate.value = Format(DateTime.Now, "yyyy-MM-dd")
-        _chgtime.value = Format(Now, "HH:mm:ss")
+        Dim dNow As DateTime = DateTime.Now
+        _chgdate.value = Format(dNow, "yyyy-MM-dd")
+        _chgtime.value = Format(dNow, "HH:mm:ss")
         ' The stamp is cleared from isChanged so that stamping alone does not mark the record as
         ' edited.
         _chgdate.isChanged = False

@@ -156,8 +156,9 @@ Public Class DiscountInfo
     ''' 设置更新日期
     ''' </summary>
     Sub SetDateTime()
-        _chgdate.value = Format(Date.Now, "yyyy-MM-dd")
-        _chgtime.value = Format(Now, "HH:mm:ss")
+        Dim dNow As DateTime = DateTime.Now
+        _chgdate.value = Format(dNow, "yyyy-MM-dd")
+        _chgtime.value = Format(dNow, "HH:mm:ss")
 
         _chgdate.IsChanged = False
         _chgtime.IsChanged = False

@@ -187,8 +187,9 @@ Public Class DiscountInfo2
     End Property
     Private _chgmode As InfoBase
     Public Sub SetDateTime()
-        _chgdate.value = Format(DateTime.Now, "yyyy-MM-dd")
-        _chgtime.value = Format([Now], "HH:mm:ss")
+        Dim dNow As DateTime = DateTime.Now
+        _chgdate.value = Format(dNow, "yyyy-MM-dd")
+        _chgtime.value = Format(dNow, "HH:mm:ss")
         ' The change flags are cleared after the values are set, so this order must stay. Whatever
         ' the value setter does to isChanged is overwritten, and the automatic stamp is not
         ' reported as a user edit.

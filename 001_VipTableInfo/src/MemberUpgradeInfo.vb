@@ -167,8 +167,9 @@
         End Set
     End Property
     Public Sub SetDateTime()
-        _chgdate.value = Format(Date.Now, "yyyy-MM-dd")
-        _chgtime.value = Format(Now(), "HH:mm:ss")
+        Dim dNow As DateTime = DateTime.Now
+        _chgdate.value = Format(dNow, "yyyy-MM-dd")
+        _chgtime.value = Format(dNow, "HH:mm:ss")
         _chgdate.isChanged = False
         _chgtime.isChanged = False
     End Sub

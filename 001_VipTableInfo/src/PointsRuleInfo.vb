@@ -199,8 +199,9 @@ Public Class PointsRuleInfo
 
     '设置日期为当天日期
     Public Sub SetDateTime()
-        _chgdate.value = Format(Date.Now, "yyyy-MM-dd")
-        _chgtime.value = Format(Now, "HH:mm:ss")
+        Dim dNow As DateTime = DateTime.Now
+        _chgdate.value = Format(dNow, "yyyy-MM-dd")
+        _chgtime.value = Format(dNow, "HH:mm:ss")
         ' isChanged is reset so that stamping the date and time does not mark these fields as
         ' edited by the user.
         _chgdate.isChanged = False

@@ -153,8 +153,9 @@ Public Class StoredValueRecordInfo
 	End Property
 
 	Public Sub SetDateTime()
-		Me._chgdate.value = Format(Date.Now, "yyyy-MM-dd")
-		Me._chgtime.value = Format(Now(), "HH:mm:ss")
+		Dim dNow As DateTime = DateTime.Now
+		Me._chgdate.value = Format(dNow, "yyyy-MM-dd")
+		Me._chgtime.value = Format(dNow, "HH:mm:ss")
 		Me._chgdate.isChanged = False
 		Me._chgtime.isChanged = False
 	End Sub

@@ -198,8 +198,9 @@ Public Class User_GroupInfo
 
 #Region "初始化系统变量的类型 SetPass=密码进行特殊设置   SetDateTime=根据当前的时间日期进行设置"
     Public Sub SetDateTime()
-        _chgdate.value = Format(Date.Now, "yyyy-MM-dd")
-        _chgtime.value = Format(Now(), "HH:mm:ss")
+        Dim dNow As DateTime = DateTime.Now
+        _chgdate.value = Format(dNow, "yyyy-MM-dd")
+        _chgtime.value = Format(dNow, "HH:mm:ss")
         _chgdate.isChanged = False
         _chgtime.isChanged = False
     End Sub

@@ -218,10 +218,11 @@ Public Class Vip_Lw_ListsInfo
         RaiseEvent ValueChanged(FieldName, value)
     End Sub
     Public Sub SetDateTime()
-        ' Date and time are read from the clock separately and formatted as text, "yyyy-MM-dd" and
+        ' Date and time come from one read of the clock and are formatted as text, "yyyy-MM-dd" and
         ' 24-hour "HH:mm:ss", the same text shape as the field defaults.
-        _chgdate.value = Format(System.DateTime.Now, "yyyy-MM-dd")
-        _chgtime.value = Format(Now, "HH:mm:ss")
+        Dim dNow As DateTime = DateTime.Now
+        _chgdate.value = Format(dNow, "yyyy-MM-dd")
+        _chgtime.value = Format(dNow, "HH:mm:ss")
         ' The flags are cleared after stamping, so the automatic timestamp never counts as a
         ' caller's edit.
         _chgdate.isChanged = False

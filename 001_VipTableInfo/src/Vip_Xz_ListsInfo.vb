@@ -159,8 +159,9 @@ Public Class Vip_Xz_ListsInfo
     End Property
 
     Sub SetDateTime()
-        _chgdate.value = Format(Date.Now, "yyyy-MM-dd")
-        _chgtime.value = Format(Now, "HH:mm:ss")
+        Dim dNow As DateTime = DateTime.Now
+        _chgdate.value = Format(dNow, "yyyy-MM-dd")
+        _chgtime.value = Format(dNow, "HH:mm:ss")
         ' The stamp is set with IsChanged cleared, so getValueIsChanged reports these two fields
         ' as unchanged.
         _chgdate.IsChanged = False

@@ -265,8 +265,9 @@ Public Class Yw_GroupInfo
 
     '====Run after New
     Public Sub SetDateTime()
-        _chgdate.value = Format(DateTime.Now, "yyyy-MM-dd")
-        _chgtime.value = Format(Now, "HH:mm:ss")
+        Dim dNow As DateTime = DateTime.Now
+        _chgdate.value = Format(dNow, "yyyy-MM-dd")
+        _chgtime.value = Format(dNow, "HH:mm:ss")
         ' Cleared so the time stamp is not counted as a field change.
         _chgdate.isChanged = False
         _chgtime.isChanged = False

@@ -326,8 +326,9 @@ Public Class Yw_ItemsInfo
 #Region "自用方法"
     '自用方法
     Public Sub SetDateTime()
-        _chgdate.value = Format(Date.Now, "yyyy-MM-dd")
-        _chgtime.value = Format(Now, "HH:mm:ss")
+        Dim dNow As DateTime = DateTime.Now
+        _chgdate.value = Format(dNow, "yyyy-MM-dd")
+        _chgtime.value = Format(dNow, "HH:mm:ss")
         ' isChanged is cleared after assignment so the timestamp does not show as a changed
         ' field.
         _chgdate.isChanged = False

@@ -522,8 +522,9 @@ Imports System.IO
 	''' 
 	''' 
     Public Sub SetDateTime()
-        _chgdate.value = Format(Date.Now, "yyyy-MM-dd")
-        _chgtime.value = Format(Now, "HH:mm:ss")
+        Dim dNow As DateTime = DateTime.Now
+        _chgdate.value = Format(dNow, "yyyy-MM-dd")
+        _chgtime.value = Format(dNow, "HH:mm:ss")
 
         _chgdate.isChanged = False
         _chgtime.isChanged = False

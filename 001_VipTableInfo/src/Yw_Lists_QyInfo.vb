@@ -135,8 +135,9 @@ Public Class Yw_Lists_QyInfo
     End Property
 
     Public Sub SetDateTime()
-        _chgdate.value = Format(System.DateTime.Now, "yyyy-MM-dd")
-        _chgtime.value = Format([Now], "HH:mm:ss")
+        Dim dNow As DateTime = DateTime.Now
+        _chgdate.value = Format(dNow, "yyyy-MM-dd")
+        _chgtime.value = Format(dNow, "HH:mm:ss")
         _chgdate.isChanged = False
         _chgtime.isChanged = False
     End Sub

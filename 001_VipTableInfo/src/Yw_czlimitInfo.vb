@@ -185,8 +185,9 @@
     End Property
 
     Public Sub SetDateTime()
-        _chgdate.value = Format(Date.Now, "yyyy-MM-dd")
-        _chgtime.value = Format(Now(), "HH:mm:ss")
+        Dim dNow As DateTime = DateTime.Now
+        _chgdate.value = Format(dNow, "yyyy-MM-dd")
+        _chgtime.value = Format(dNow, "HH:mm:ss")
         ' The stamp fields are cleared as unchanged, so stamping alone never marks them as edited.
         _chgdate.isChanged = False
         _chgtime.isChanged = False

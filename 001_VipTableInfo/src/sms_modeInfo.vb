@@ -146,8 +146,9 @@ Public Class sms_modeInfo
     End Property
 
     Public Sub SetDateTime()
-        _chgdate.value = Format(Date.Now, "yyyy-MM-dd")
-        _chgtime.value = Format(Now, "HH:mm:ss")
+        Dim dNow As DateTime = DateTime.Now
+        _chgdate.value = Format(dNow, "yyyy-MM-dd")
+        _chgtime.value = Format(dNow, "HH:mm:ss")
         ' The stamp is written without leaving these fields flagged as changed, so setting the
         ' time does not count as an edit.
         _chgdate.isChanged = False

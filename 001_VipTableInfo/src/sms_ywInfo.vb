@@ -162,8 +162,9 @@ Public Class sms_ywInfo
     ''' isChanged is reset after the assignments, so the timestamps do not count as user changes.
     ''' </summary>
     Public Sub SetDateTime()
-        _chgdate.value = Format(DateTime.Now, "yyyy-MM-dd")
-        _chgtime.value = Format(Now, "HH:mm:ss")
+        Dim dNow As DateTime = DateTime.Now
+        _chgdate.value = Format(dNow, "yyyy-MM-dd")
+        _chgtime.value = Format(dNow, "HH:mm:ss")
         _chgdate.isChanged = False
         _chgtime.isChanged = False
     End Sub

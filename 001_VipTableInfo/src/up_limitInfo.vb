@@ -234,8 +234,9 @@
     Public Sub SetDateTime()
         ' Stored as text, e.g. "yyyy-MM-dd" and a 24-hour "HH:mm:ss", matching the string defaults
         ' of chgdate and chgtime.
-        _chgdate.value = Format(Date.Now, "yyyy-MM-dd")
-        _chgtime.value = Format([Now], "HH:mm:ss")
+        Dim dNow As DateTime = DateTime.Now
+        _chgdate.value = Format(dNow, "yyyy-MM-dd")
+        _chgtime.value = Format(dNow, "HH:mm:ss")
         ' Cleared so that stamping the date and time is not reported as a field change.
         _chgdate.isChanged = False
         _chgtime.isChanged = False

@@ -145,8 +145,9 @@ Public Class vip_pq_backInfo
 #End Region
     '设置修改时间
     Public Sub SetDateTime()
-        Me._chgdate.value = Format(DateTime.Now, "yyyy-MM-dd")
-        Me._chgtime.value = Format(Now, "HH:mm:ss")
+        Dim dNow As DateTime = DateTime.Now
+        Me._chgdate.value = Format(dNow, "yyyy-MM-dd")
+        Me._chgtime.value = Format(dNow, "HH:mm:ss")
         Me._chgdate.isChanged = False
         Me._chgtime.isChanged = False
     End Sub

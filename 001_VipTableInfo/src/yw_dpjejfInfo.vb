@@ -183,8 +183,9 @@ Public Class yw_dpjejfInfo
     End Property
     ''' <summary>给时间更新的栏位给赋值</summary>
     Public Sub SetDateTime()
-        _chgdate.value = Format(System.DateTime.Now(), "yyyy-MM-dd")
-        _chgtime.value = Format(Now(), "HH:mm:ss")
+        Dim dNow As DateTime = DateTime.Now
+        _chgdate.value = Format(dNow, "yyyy-MM-dd")
+        _chgtime.value = Format(dNow, "HH:mm:ss")
         ' The flags are cleared after assignment so the automatic stamp alone is not reported
         ' through isChanged as an edit.
         _chgdate.isChanged = False

@@ -171,8 +171,9 @@ Public Class yw_dpjeyhInfo
         	End Set
     End Property
     Public Sub SetDateTime()
-        _chgdate.value = Format(Date.Now, "yyyy-MM-dd")
-        _chgtime.value = Format(Now, "HH:mm:ss")
+        Dim dNow As DateTime = DateTime.Now
+        _chgdate.value = Format(dNow, "yyyy-MM-dd")
+        _chgtime.value = Format(dNow, "HH:mm:ss")
         ' The two stamps were just assigned, and this resets their change flags so that stamping
         ' alone leaves them reading as unchanged.
         _chgdate.isChanged = False

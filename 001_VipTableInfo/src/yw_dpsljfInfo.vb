@@ -177,8 +177,9 @@ Public Class yw_dpsljfInfo
 
     #Region "计算字段"
     Public Sub SetDateTime()
-        _chgdate.value = Format(DateTime.Now, "yyyy-MM-dd")
-        _chgtime.value = Format(Now(), "HH:mm:ss")
+        Dim dNow As DateTime = DateTime.Now
+        _chgdate.value = Format(dNow, "yyyy-MM-dd")
+        _chgtime.value = Format(dNow, "HH:mm:ss")
         ' Clears the change flag after stamping so the two stamp fields read as unchanged.
         _chgdate.isChanged = False
         _chgtime.isChanged = False

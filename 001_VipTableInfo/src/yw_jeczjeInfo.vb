@@ -172,8 +172,9 @@ Public Class yw_jeczjeInfo
     Public Sub SetDateTime()
         ' This is the same text format as the constructor defaults "2000-01-01" and "00:00:00", so
         ' stamped and default values compare alike.
-        Me._chgdate.value = Format(DateTime.Now, "yyyy-MM-dd")
-        Me._chgtime.value = Format(Now, "HH:mm:ss")
+        Dim dNow As DateTime = DateTime.Now
+        Me._chgdate.value = Format(dNow, "yyyy-MM-dd")
+        Me._chgtime.value = Format(dNow, "HH:mm:ss")
         ' The stamp is set, then marked unchanged, so refreshing date and time is not reported as
         ' an edit through getValueIsChanged.
         Me._chgdate.isChanged = False

@@ -236,8 +236,9 @@ Public Class yw_jeczjfInfo
     ''' <remarks></remarks>
     Public Sub SetDateTime()
         ' The date is written as yyyy-MM-dd and the time as HH:mm:ss on a 24-hour clock.
-        _chgdate.value = Format(DateTime.Now, "yyyy-MM-dd")
-        _chgtime.value = Format(Now(), "HH:mm:ss")
+        Dim dNow As DateTime = DateTime.Now
+        _chgdate.value = Format(dNow, "yyyy-MM-dd")
+        _chgtime.value = Format(dNow, "HH:mm:ss")
         ' The change flags are cleared right after stamping, so anything that reads isChanged does
         ' not see the stamp as an edit.
         _chgdate.isChanged = False

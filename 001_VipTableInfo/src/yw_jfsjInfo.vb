@@ -129,12 +129,12 @@ Public Class yw_jfsjInfo
     End Property
 
     ''' <summary>
-    ''' The time stamp is taken from two reads of the clock, so the date and time can straddle
-    ''' midnight.
+    ''' The date and time stamp come from one read of the clock.
     ''' </summary>
     Public Sub SetDateTime()
-        _chgdate.value = Format(System.DateTime.Now, "yyyy-MM-dd")
-        _chgtime.value = Format(DateAndTime.Now, "HH:mm:ss")
+        Dim dNow As DateTime = DateTime.Now
+        _chgdate.value = Format(dNow, "yyyy-MM-dd")
+        _chgtime.value = Format(dNow, "HH:mm:ss")
 
         ' 去除更新的状态
         _chgdate.isChanged = False

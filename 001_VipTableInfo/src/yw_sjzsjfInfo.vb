@@ -159,8 +159,9 @@ End Sub
 	#Region "设置默认的时间"
     ''' <summary>设置默认的时间</summary>
     Public Sub SetDateTime()
-        _chgdate.value = Format(DateTime.Now, "yyyy-MM-dd")
-        _chgtime.value = Format([Now], "HH:mm:ss")
+        Dim dNow As DateTime = DateTime.Now
+        _chgdate.value = Format(dNow, "yyyy-MM-dd")
+        _chgtime.value = Format(dNow, "HH:mm:ss")
         ' The automatic stamp is marked unchanged so that it does not count as an edit made by the
         ' caller.
         _chgdate.isChanged = False

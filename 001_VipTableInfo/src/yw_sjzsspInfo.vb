@@ -181,8 +181,9 @@ Public Class yw_sjzsspInfo
     ''' 设置更新时间..
     ''' </summary>
     Public Sub SetDateTime()
-        _chgdate.value = Format(Date.Now, "yyyy-MM-dd")
-        _chgtime.value = Format(Now, "HH:mm:ss")
+        Dim dNow As DateTime = DateTime.Now
+        _chgdate.value = Format(dNow, "yyyy-MM-dd")
+        _chgtime.value = Format(dNow, "HH:mm:ss")
         '重新设置，不然更新的时候不会加入
         _chgdate.isChanged = False
         _chgtime.isChanged = False
