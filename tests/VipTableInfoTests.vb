@@ -46,6 +46,8 @@ Public Class VipTableInfoTests
         oCard.mc.value = "新"
         Assert.StartsWith("Update  BcCard  Set mc='新',", oCard.CheckHaveRun())
         Assert.EndsWith(" Where ny = '2026-12-14' And id = 'C0001' And cs = 3", oCard.CheckHaveRun())
+        oCard.id.value = "SX01"
+        Assert.EndsWith(" Where ny = '2026-12-14' And id = 'SX01' And cs = 3", oCard.CheckHaveRun())
     End Sub
 
     <Fact>
@@ -62,6 +64,7 @@ Public Class VipTableInfoTests
         Assert.Equal("C0002", oCard.id.value)
         Assert.Equal(55.5D, oCard.syje.value)
         Assert.Null(New BcCardInfo().Convert(New ArrayList))
+        Assert.Null(New BcCardInfo().Convert(New ArrayList From {New ItemRow("nothere", 1)}))
 
         oCard.SetValue("MC", "李四")
         oCard.SetValue("nothere", "x")
@@ -93,8 +96,11 @@ Public Class VipTableInfoTests
     Public Sub Clone_Is_Independent_And_ItemRows_Finds_By_Name_In_Any_Case()
         Dim oCard As New BcCardInfo
         oCard.mc.value = "原"
+        Dim lSeen As New List(Of String)
+        AddHandler oCard.ValueChanged, Sub(sField, oValue) lSeen.Add(sField)
         Dim oClone As BcCardInfo = oCard.clone()
         oClone.mc.value = "新"
+        Assert.Empty(lSeen)
         Assert.Equal("原", oCard.mc.value)
         Assert.Equal("新", oClone.mc.value)
 

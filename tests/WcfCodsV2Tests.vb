@@ -235,19 +235,20 @@ Public Class WcfCodsV2Tests
     <Fact>
     Public Sub Day_End_Cashier_Change_And_BC_Card_Rows_Land_In_Their_Own_Tables()
         Dim oService As GetDataParaInfo = Service()
-        Dim dSet As DataSet = Sales("J1", "K1", "B1", "B2")
+        Dim dSet As DataSet = Sales("J1", "K'1", "B1", "B2")
         Dim dRows As DataRowCollection = dSet.Tables(0).Rows
         dRows(0)("spno") = "JZBZ" : dRows(1)("spno") = "CHG_SKY" : dRows(2)("spno") = "BCCARD" : dRows(3)("spno") = "BCCARD"
-        dRows(1)("mc") = "张三" : dRows(2)("mc") = "BC卡" : dRows(2)("cd") = "BC9" : dRows(3)("spgg") = "VIP充值"
+        dRows(2)("cd") = "BC9" : dRows(3)("spgg") = "VIP充值"
         For iUpload As Integer = 1 To 2
             Dim dReply As DataSet = oService.UnZipSDataSet(oService.AcceptXs(oService.GetZipSDataSet(dSet), "0001", "01", "DOG1"))
-            Assert.Equal({"J1", "K1", "B1"}.Select(Function(sId) "delete from Xs  Where sc='0001' and ny='2026-12-14' and onlyid='" & sId & "'"),
+            Assert.Equal({"J1", "K''1", "B1"}.Select(Function(sId) "delete from Xs  Where sc='0001' and ny='2026-12-14' and onlyid='" & sId & "'"),
                          dReply.Tables("ReturnTab").Rows.Cast(Of DataRow).Select(Function(r) r("RunSql").ToString))
-            Assert.Equal("1|1|1|0", String.Join("|", Sql("select count(*) from xsSkjEnd where xsonlyid = 'J1'"), Sql("select count(*) from skyworktime where onlyid = 'K1'"),
+            Assert.Equal("1|1|1|0", String.Join("|", Sql("select count(*) from xsSkjEnd where xsonlyid = 'J1'"), Sql("select count(*) from skyworktime where onlyid = 'K''1'"),
                                                    Sql("select count(*) from Bccard where id = 'BC9'"), Sql("select count(*) from Xs")))
         Next
         Assert.Equal(3.5D, CDec(Sql("select bcje from Bccard")))
         Assert.Equal(5.5D, CDec(Sql("select bchje from Bccard")))
+        Assert.Equal("O'Neil水|O'Neil水", Sql("select skymc from skyworktime") & "|" & Sql("select mc from Bccard"))
     End Sub
 
     <Fact>
