@@ -584,7 +584,7 @@ Public Class CardValueDataInfo
     Public Function Convert(ByVal dRow As System.Data.DataRow) As CardValueDataInfo
         If dRow Is Nothing Then Return Nothing
 
-        Dim dkRun As Boolean = False
+        Dim dFind As Boolean = False
         For Each dCol As DataColumn In dRow.Table.Columns
             Dim pInfo As System.Reflection.PropertyInfo = Me.GetType.GetProperty(LCase(dCol.ColumnName))
             If Not pInfo Is Nothing Then
@@ -595,12 +595,12 @@ Public Class CardValueDataInfo
                 oInfo.oldvalue = dRow.Item(oInfo.fieldName)
                 oInfo.isChanged = False
                 oInfo.visible = True
-                dkRun = True
+                dFind = True
             End If
         Next
 
         ' Returns Nothing only when no column matched, and in that case no field was touched.
-        If dkRun Then
+        If dFind Then
             Return Me
         Else
             Return Nothing
@@ -612,7 +612,7 @@ Public Class CardValueDataInfo
     ''' </summary>
     Public Function Convert(ByVal Reader As ArrayList) As CardValueDataInfo
         If Reader Is Nothing Then Return Nothing
-        Dim dkRun As Boolean = False
+        Dim dFind As Boolean = False
 
         For [iS] As Integer = 0 To Reader.Count - 1
             Dim pInfo As System.Reflection.PropertyInfo = Me.GetType.GetProperty(LCase(Reader.Item([iS]).name))
@@ -622,11 +622,11 @@ Public Class CardValueDataInfo
                 oInfo.oldvalue = Reader.Item([iS]).value
                 oInfo.isChanged = False
                 oInfo.visible = True
-                dkRun = True
+                dFind = True
             End If
         Next
 
-        If dkRun Then
+        If dFind Then
             Return Me
         Else
             Return Nothing
@@ -640,7 +640,7 @@ Public Class CardValueDataInfo
     ''' </summary>
     Public Sub Convert(ByVal _CardValueDataInfo As CardValueDataInfo, ByRef dRow As System.Data.DataRow)
         If dRow Is Nothing Then Exit Sub
-        Dim dkRun As Boolean = False
+        Dim dFind As Boolean = False
         For Each dCol As DataColumn In dRow.Table.Columns
             Dim pInfo As System.Reflection.PropertyInfo = _CardValueDataInfo.GetType.GetProperty(LCase(dCol.ColumnName))
             If Not pInfo Is Nothing Then

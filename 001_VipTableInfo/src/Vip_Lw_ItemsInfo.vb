@@ -404,7 +404,7 @@ Public Class Vip_Lw_ItemsInfo
             Return Nothing
         End If
 
-        Dim flagF As Boolean = False
+        Dim dFind As Boolean = False
         Dim pf As System.Reflection.PropertyInfo
         Dim fb As Infobase
         Dim _col As DataColumn
@@ -417,11 +417,11 @@ Public Class Vip_Lw_ItemsInfo
                 fb.oldvalue = dRow(fb.fieldName)
                 fb.isChanged = False
                 fb.visible = True
-                flagF = True
+                dFind = True
             End If
         Next
 
-        If flagF = True Then
+        If dFind = True Then
             Return Me
         Else
             Return Nothing
@@ -433,7 +433,7 @@ Public Class Vip_Lw_ItemsInfo
             Return Nothing
         End If
 
-        Dim flagF As Boolean = False
+        Dim dFind As Boolean = False
         Dim pf As System.Reflection.PropertyInfo
         Dim fb As Infobase
 
@@ -445,11 +445,11 @@ Public Class Vip_Lw_ItemsInfo
                 fb.oldvalue = Reader(i).value
                 fb.isChanged = False
                 fb.visible = True
-                flagF = True
+                dFind = True
             End If
         Next
 
-        If flagF = True Then
+        If dFind = True Then
             Return Me
         Else
             Return Nothing
@@ -463,7 +463,7 @@ Public Class Vip_Lw_ItemsInfo
             Exit Sub
         End If
 
-        Dim flagF As Boolean = False
+        Dim dFind As Boolean = False
         Dim _columVS As DataColumn
         For Each _columVS In dRow.Table.Columns
             Dim pf As System.Reflection.PropertyInfo

@@ -425,7 +425,7 @@ Public Class Vip_Lw_ListsInfo
     Public Function Convert(ByVal dRow As DataRow) As Vip_Lw_ListsInfo
         If dRow Is Nothing Then Return Nothing
         Dim dCol As DataColumn
-        Dim hCode As Boolean = False
+        Dim dFind As Boolean = False
         Dim nInfoBase As InfoBase
         Dim nPropertyInfo As System.Reflection.PropertyInfo
         For Each dCol In dRow.Table.Columns
@@ -440,12 +440,12 @@ Public Class Vip_Lw_ListsInfo
                 nInfoBase.oldvalue = dRow(nInfoBase.fieldName)
                 nInfoBase.isChanged = False
                 nInfoBase.visible = True
-                hCode = True
+                dFind = True
             End If
         Next
         ' This fills and returns this same instance. It returns Nothing only when no column
         ' matched a property.
-        If hCode Then
+        If dFind Then
             Return Me
         Else
             Return Nothing
@@ -454,7 +454,7 @@ Public Class Vip_Lw_ListsInfo
 
     Public Function Convert(ByVal Reader As System.Collections.ArrayList) As Vip_Lw_ListsInfo
         If Reader Is Nothing Then Return Nothing
-        Dim hCode As Boolean = False
+        Dim dFind As Boolean = False
         Dim nInfoBase As InfoBase
         For i As Integer = 0 To Reader.Count - 1
             ' Reader items are late-bound (.name, .value), which needs Option Strict Off.
@@ -465,10 +465,10 @@ Public Class Vip_Lw_ListsInfo
                 nInfoBase.oldvalue = Reader(i).value
                 nInfoBase.isChanged = False
                 nInfoBase.visible = True
-                hCode = True
+                dFind = True
             End If
         Next
-        If hCode Then
+        If dFind Then
             Return Me
         Else
             Return Nothing
@@ -478,7 +478,7 @@ Public Class Vip_Lw_ListsInfo
     Public Sub Convert(ByVal _Vip_Lw_ListsInfo As Vip_Lw_ListsInfo, ByRef dRow As DataRow)
         If dRow Is Nothing Then Exit Sub
         Dim dCol As DataColumn
-        Dim hCode As Boolean = False
+        Dim dFind As Boolean = False
         Dim nInfoBase As InfoBase
         Dim nPropertyInfo As System.Reflection.PropertyInfo
         For Each dCol In dRow.Table.Columns
@@ -520,10 +520,10 @@ Public Class Vip_Lw_ListsInfo
     End Function
 
     Public Function iFExistInTab(ByVal oTab As System.Data.DataTable) As Boolean
-        Dim hCode As Boolean = False
-        If oTab Is Nothing Then Return hCode
+        Dim dFind As Boolean = False
+        If oTab Is Nothing Then Return dFind
         ' This only tests for at least one row and never looks at the row content.
-        If oTab.Rows.Count <= 0 Then Return hCode
+        If oTab.Rows.Count <= 0 Then Return dFind
         Return True
     End Function
 

@@ -555,7 +555,7 @@ Public Class Yw_GroupInfo
         If (dRow Is Nothing) Then
             Return Nothing
         End If
-        Dim bIsNull As Boolean = False
+        Dim dFind As Boolean = False
         Dim oColumn As DataColumn
         Dim oInfo As InfoBase
         Dim pi As PropertyInfo
@@ -572,11 +572,11 @@ Public Class Yw_GroupInfo
                 oInfo.oldvalue = dRow(oInfo.fieldName)
                 oInfo.isChanged = False
                 oInfo.visible = True
-                bIsNull = True
+                dFind = True
             End If
         Next
 
-        If (bIsNull = True) Then
+        If (dFind = True) Then
             ' Returns this same instance filled in, not a new object. Nothing comes back only when
             ' no column matched a property.
             Return Me
@@ -589,7 +589,7 @@ Public Class Yw_GroupInfo
         If Reader Is Nothing Then
             Return Nothing
         End If
-        Dim bIsNull As Boolean = False
+        Dim dFind As Boolean = False
         Dim oInfo As InfoBase
         Dim pi As PropertyInfo
         Dim i As Integer
@@ -603,11 +603,11 @@ Public Class Yw_GroupInfo
                 oInfo.oldvalue = Reader(i).value
                 oInfo.isChanged = False
                 oInfo.visible = True
-                bIsNull = True
+                dFind = True
             End If
         Next
 
-        If (bIsNull) Then
+        If (dFind) Then
             Return Me
         Else
             Return Nothing
@@ -618,7 +618,7 @@ Public Class Yw_GroupInfo
         If (dRow Is Nothing) Then
             Exit Sub
         End If
-        Dim bIsNull As Boolean = False
+        Dim dFind As Boolean = False
         Dim oColumn As DataColumn
         Dim oInfo As InfoBase
         Dim pi As PropertyInfo

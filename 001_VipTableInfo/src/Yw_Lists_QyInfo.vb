@@ -350,7 +350,7 @@ Public Class Yw_Lists_QyInfo
         If dRow Is Nothing Then
             Convert = Nothing
         Else
-            Dim iCount As Boolean = False
+            Dim dFind As Boolean = False
             Dim oColumn As DataColumn
             For Each oColumn In dRow.Table.Columns
                 Dim PInfo As PropertyInfo = Me.GetType.GetProperty(LCase(oColumn.ColumnName))
@@ -360,10 +360,10 @@ Public Class Yw_Lists_QyInfo
                     oData.oldvalue = dRow(oData.fieldName)
                     oData.isChanged = False
                     oData.visible = True
-                    iCount = True
+                    dFind = True
                 End If
             Next oColumn
-            If iCount = True Then
+            If dFind = True Then
                 Return Me
             Else
                 Return Nothing
@@ -374,7 +374,7 @@ Public Class Yw_Lists_QyInfo
         If Reader Is Nothing Then
             Convert = Nothing
         Else
-            Dim iCount As Boolean = False
+            Dim dFind As Boolean = False
             For i As Integer = 0 To Reader.Count - 1
                 Dim PInfo As PropertyInfo = Me.GetType.GetProperty(LCase(Reader(i).name))
                 If Not PInfo Is Nothing Then
@@ -383,10 +383,10 @@ Public Class Yw_Lists_QyInfo
                     oData.oldvalue = Reader(i).value
                     oData.isChanged = False
                     oData.visible = True
-                    iCount = True
+                    dFind = True
                 End If
             Next
-            If iCount = True Then
+            If dFind = True Then
                 Return Me
             Else
                 Return Nothing
@@ -397,7 +397,7 @@ Public Class Yw_Lists_QyInfo
         If dRow Is Nothing Then
             Exit Sub
         Else
-            Dim iCount As Boolean = False
+            Dim dFind As Boolean = False
             Dim oColumn As DataColumn
             For Each oColumn In dRow.Table.Columns
                 Dim PInfo As PropertyInfo = _Yw_Lists_QyInfo.GetType.GetProperty(LCase(oColumn.ColumnName))

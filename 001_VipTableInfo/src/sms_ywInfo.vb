@@ -410,8 +410,8 @@ Public Class sms_ywInfo
             Return Nothing
         End If
 
-        Dim i As Boolean
-        i = False
+        Dim dFind As Boolean
+        dFind = False
         For Each field As DataColumn In dRow.Table.Columns
             Dim oProperty As PropertyInfo = Me.GetType().GetProperty(LCase(field.ColumnName))
             If oProperty IsNot Nothing Then
@@ -420,10 +420,10 @@ Public Class sms_ywInfo
                 ovalue.OldValue = dRow(ovalue.fieldName)
                 ovalue.isChanged = False
                 ovalue.visible = True
-                i = True
+                dFind = True
             End If
         Next
-        If i Then
+        If dFind Then
             Return Me
         Else
             Return Nothing
@@ -436,8 +436,8 @@ Public Class sms_ywInfo
         If Reader Is Nothing Then
             Return Nothing
         End If
-        Dim i As Boolean
-        i = False
+        Dim dFind As Boolean
+        dFind = False
         ' Each item is late-bound and must expose name and value.
         For k As Integer = 0 To Reader.Count - 1
             Dim oProperty As PropertyInfo = Me.GetType().GetProperty(LCase(Reader(k).name))
@@ -447,10 +447,10 @@ Public Class sms_ywInfo
                 ovalue.OldValue = Reader(k).value
                 ovalue.isChanged = False
                 ovalue.visible = True
-                i = True
+                dFind = True
             End If
         Next
-        If i Then
+        If dFind Then
             Return Me
         Else
             Return Nothing

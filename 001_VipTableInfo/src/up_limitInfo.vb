@@ -493,7 +493,7 @@
         If dRow Is Nothing Then Return Nothing
         Dim info As System.Reflection.PropertyInfo
         Dim myValue As infoBase
-        Dim iOk As Boolean = False
+        Dim dFind As Boolean = False
         Dim dcolumn As DataColumn
         For Each dcolumn In dRow.Table.Columns
             ' Properties are found by the lowercased column name with a case-sensitive lookup, so
@@ -508,10 +508,10 @@
                 myValue.oldvalue = dRow(myValue.fieldName)
                 myValue.isChanged = False
                 myValue.visible = True
-                iOk = True
+                dFind = True
             End If
         Next
-        If iOk Then
+        If dFind Then
             Return Me
         Else
             Return Nothing
@@ -524,7 +524,7 @@
         If Reader Is Nothing Then Return Nothing
         Dim info As System.Reflection.PropertyInfo
         Dim myValue As infoBase
-        Dim iOk As Boolean = False
+        Dim dFind As Boolean = False
         For Rowi As Integer = 0 To Reader.Count - 1
             info = Me.[GetType]().GetProperty(LCase(Reader(Rowi).name))
             If info IsNot Nothing Then
@@ -533,10 +533,10 @@
                 myValue.oldvalue = Reader(Rowi).value
                 myValue.isChanged = False
                 myValue.visible = True
-                iOk = True
+                dFind = True
             End If
         Next
-        If iOk Then
+        If dFind Then
             Return Me
         Else
             Return Nothing
@@ -549,7 +549,7 @@
         If dRow Is Nothing Then Return
         Dim info As System.Reflection.PropertyInfo
         Dim myValue As infoBase
-        Dim iOk As Boolean = False
+        Dim dFind As Boolean = False
         Dim dcolumn As DataColumn
         For Each dcolumn In dRow.Table.Columns
             ' Properties are read from the passed record, not from Me; columns without a matching

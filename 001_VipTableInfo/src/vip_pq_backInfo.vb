@@ -348,7 +348,7 @@ Public Class vip_pq_backInfo
 #Region "将一行转化成类  重载方式Reader"
     Public Function Convert(ByVal dRow As System.Data.DataRow) As vip_pq_backInfo
         If dRow Is Nothing Then Return Nothing
-        Dim dReval As Boolean = False
+        Dim dFind As Boolean = False
         For Each dc As System.Data.DataColumn In dRow.Table.Columns
             Dim pi As Reflection.PropertyInfo = Me.GetType().GetProperty(LCase(dc.ColumnName))
             If Not pi Is Nothing Then
@@ -357,10 +357,10 @@ Public Class vip_pq_backInfo
                 io.oldvalue = dRow(io.fieldName)
                 io.isChanged = False
                 io.visible = True
-                dReval = True
+                dFind = True
             End If
         Next
-        If dReval Then
+        If dFind Then
             Return Me
         Else
             Return Nothing
@@ -369,7 +369,7 @@ Public Class vip_pq_backInfo
     End Function
         Public Function Convert(ByVal Reader As System.Collections.ArrayList) As vip_pq_backInfo
             If Reader Is Nothing Then Return Nothing
-            Dim dReval As Boolean = False
+            Dim dFind As Boolean = False
             For i As Integer = 0 To Reader.Count - 1
                 Dim pi As Reflection.PropertyInfo = Me.GetType().GetProperty(LCase(Reader(i).name))
                 If Not pi Is Nothing Then
@@ -378,10 +378,10 @@ Public Class vip_pq_backInfo
                     io.oldvalue = Reader(i).value
                     io.isChanged = False
                     io.visible = True
-                    dReval = True
+                    dFind = True
                 End If
             Next
-            If dReval Then
+            If dFind Then
                 Return Me
             Else
                 Return Nothing
@@ -392,7 +392,7 @@ Public Class vip_pq_backInfo
         If dRow Is Nothing Then
             Exit Sub
         Else
-            Dim dReval As Boolean = False
+            Dim dFind As Boolean = False
             For Each dc As System.Data.DataColumn In dRow.Table.Columns
                 Dim pi As Reflection.PropertyInfo = _vip_pq_backInfo.GetType().GetProperty(LCase(dc.ColumnName))
                 If Not pi Is Nothing Then

@@ -183,7 +183,7 @@ Partial Public Class yw_dxmodInfo
     Public Function Convert(ByVal dRow As DataRow) As yw_dxmodInfo
         If dRow Is Nothing Then Return Nothing
         Dim oColumn As DataColumn
-        Dim bValueChanged As Boolean = False
+        Dim dFind As Boolean = False
         Dim oInfo As InfoBase
         Dim oProperty As Reflection.PropertyInfo
         For Each oColumn In dRow.Table.Columns
@@ -194,16 +194,16 @@ Partial Public Class yw_dxmodInfo
                 oInfo.oldvalue = dRow.Item(oInfo.fieldName)
                 oInfo.isChanged = False
                 oInfo.visible = True
-                bValueChanged = True
+                dFind = True
             End If
         Next
-        If bValueChanged Then Return Me Else Return Nothing
+        If dFind Then Return Me Else Return Nothing
     End Function
 
     Public Function Convert(ByVal Reader As ArrayList) As yw_dxmodInfo
         If Reader Is Nothing Then Return Nothing
         Dim n As Integer
-        Dim bValueChanged As Boolean = False
+        Dim dFind As Boolean = False
         Dim oInfo As InfoBase
         Dim oProperty As Reflection.PropertyInfo
         For n = 0 To Reader.Count - 1
@@ -214,15 +214,15 @@ Partial Public Class yw_dxmodInfo
                 oInfo.oldvalue = Reader(n).value
                 oInfo.isChanged = False
                 oInfo.visible = True
-                bValueChanged = True
+                dFind = True
             End If
         Next
-        If bValueChanged Then Return Me Else Return Nothing
+        If dFind Then Return Me Else Return Nothing
     End Function
     Public Sub Convert(ByVal _yw_dxmodInfo As yw_dxmodInfo, ByRef dRow As DataRow)
         If dRow Is Nothing Then Exit Sub
         Dim oColumn As DataColumn
-        Dim bValueChanged As Boolean = False
+        Dim dFind As Boolean = False
         Dim oInfo As InfoBase
         Dim oProperty As Reflection.PropertyInfo
         For Each oColumn In dRow.Table.Columns

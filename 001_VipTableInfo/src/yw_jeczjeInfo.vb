@@ -622,7 +622,7 @@ Public Class yw_jeczjeInfo
     ''' <remarks></remarks>
     Public Function [Convert](ByVal dRow As DataRow) As yw_jeczjeInfo
         If dRow Is Nothing Then Return Nothing
-        Dim sReturn As Boolean = False
+        Dim dFind As Boolean = False
 
         For Each _DataColumn As DataColumn In dRow.Table.Columns
             ' GetProperty is case-sensitive here, so the column name is lowercased to match the
@@ -638,12 +638,12 @@ Public Class yw_jeczjeInfo
                 oInfo.oldvalue = dRow(oInfo.fieldName)
                 oInfo.isChanged = False
                 oInfo.visible = True
-                sReturn = True
+                dFind = True
             End If
         Next
         ' This instance is filled and returned, not a new one. Nothing comes back only when no
         ' column matched a property.
-        If sReturn Then
+        If dFind Then
             Return Me
         End If
         Return Nothing
@@ -657,7 +657,7 @@ Public Class yw_jeczjeInfo
     ''' <remarks>你也可以使用XML方式转换的方法做</remarks>
     Public Function [Convert](ByVal Reader As ArrayList) As yw_jeczjeInfo
         If Reader Is Nothing Then Return Nothing
-        Dim sReturn As Boolean = False
+        Dim dFind As Boolean = False
 
         For i As Integer = 0 To Reader.Count - 1
             ' Each element must expose name and value members, which are read late-bound.
@@ -668,10 +668,10 @@ Public Class yw_jeczjeInfo
                 oInfo.oldvalue = Reader(i).value
                 oInfo.isChanged = False
                 oInfo.visible = True
-                sReturn = True
+                dFind = True
             End If
         Next
-        If sReturn Then
+        If dFind Then
             Return Me
         End If
         Return Nothing
@@ -685,7 +685,7 @@ Public Class yw_jeczjeInfo
     ''' <remarks></remarks>
     Public Sub [Convert](ByVal _yw_jeczjeInfo As yw_jeczjeInfo, ByRef dRow As DataRow)
         If dRow Is Nothing Then Exit Sub
-        Dim sReturn As Boolean = False
+        Dim dFind As Boolean = False
         For Each _DataColumn As DataColumn In dRow.Table.Columns
             Dim pInfoBase As System.Reflection.PropertyInfo = _yw_jeczjeInfo.GetType().GetProperty(LCase(_DataColumn.ColumnName))
             If Not pInfoBase Is Nothing Then            'Reflection

@@ -486,7 +486,7 @@ Public Class yw_sjzsspInfo
         Dim _InfoBase As InfoBase
         If dRow Is Nothing Then Return Nothing
         Dim pInfo As Reflection.PropertyInfo
-        Dim dOneChg As Boolean = False
+        Dim dFind As Boolean = False
         Dim _col As DataColumn
         '' 循环使(注意使用大小写，避免多个DataGrid同时使用一个对象.)
         For Each _col In dRow.Table.Columns
@@ -502,12 +502,12 @@ Public Class yw_sjzsspInfo
                 ' record reports no changes. DBNull cells are copied as they are.
                 _InfoBase.isChanged = False
                 _InfoBase.visible = True
-                dOneChg = True
+                dFind = True
             End If
         Next
         ' This instance itself is filled and returned. Nothing is returned when no column matched
         ' a property.
-        If dOneChg Then Return Me
+        If dFind Then Return Me
         Return Nothing
     End Function
 
@@ -520,7 +520,7 @@ Public Class yw_sjzsspInfo
         Dim _InfoBase As InfoBase
         If Reader Is Nothing Then Return Nothing
         Dim pInfo As Reflection.PropertyInfo
-        Dim dOneChg As Boolean = False
+        Dim dFind As Boolean = False
         For i As Integer = 0 To Reader.Count - 1
             ' Elements are read late-bound through .name and .value, so each item must expose both
             ' members or a MissingMemberException is thrown.
@@ -531,10 +531,10 @@ Public Class yw_sjzsspInfo
                 _InfoBase.oldvalue = Reader(i).value
                 _InfoBase.isChanged = False
                 _InfoBase.visible = True
-                dOneChg = True
+                dFind = True
             End If
         Next
-        If dOneChg Then Return Me
+        If dFind Then Return Me
         Return Nothing
     End Function
 
@@ -543,7 +543,7 @@ Public Class yw_sjzsspInfo
         Dim _InfoBase As InfoBase
         If dRow Is Nothing Then Exit Sub
         Dim pInfo As Reflection.PropertyInfo
-        Dim dOneChg As Boolean = False
+        Dim dFind As Boolean = False
         Dim _col As DataColumn
         '' 循环使(注意使用大小写，避免多个DataGrid同时使用一个对象.)
         For Each _col In dRow.Table.Columns
