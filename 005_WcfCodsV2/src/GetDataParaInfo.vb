@@ -981,34 +981,34 @@ Public Class GetDataParaInfo
         sInsert += "'{ifdel}','{ifdelyy}','{onlyid}','{chgdate}','{chgtime}','{chgmode}','{mid}','{serverdate}',"
         sInsert += "'{servertime}','{bindingmode}','{bindingstring}'"
         sInsert += ")"
-        sInsert = Acctools.ReplaceExp(sInsert, "{no1}", SqlText(dXsRow.Item("sc")))
-        sInsert = Acctools.ReplaceExp(sInsert, "{ny}", SqlText(dXsRow.Item("ny")))
+        sInsert = Acctools.ReplaceExp(sInsert, "{no1}", GetS.CVT(dXsRow.Item("sc")))
+        sInsert = Acctools.ReplaceExp(sInsert, "{ny}", GetS.CVT(dXsRow.Item("ny")))
         sInsert = Acctools.ReplaceExp(sInsert, "{sx}", "77")
-        sInsert = Acctools.ReplaceExp(sInsert, "{id}", SqlText(dXsRow.Item("cd")))
-        sInsert = Acctools.ReplaceExp(sInsert, "{mc}", SqlText(dXsRow.Item("mc")))
-        sInsert = Acctools.ReplaceExp(sInsert, "{xz}", SqlText(dXsRow.Item("dw")))
+        sInsert = Acctools.ReplaceExp(sInsert, "{id}", GetS.CVT(dXsRow.Item("cd")))
+        sInsert = Acctools.ReplaceExp(sInsert, "{mc}", GetS.CVT(dXsRow.Item("mc")))
+        sInsert = Acctools.ReplaceExp(sInsert, "{xz}", GetS.CVT(dXsRow.Item("dw")))
         dje = Val(dXsRow.Item("dssl").ToString)
         sInsert = Acctools.ReplaceExp(sInsert, "{syje}", dje.ToString)      '剩余金额
         dje = CDec(Val(dXsRow.Item("xsje").ToString))
         sInsert = Acctools.ReplaceExp(sInsert, "{bcje}", dje.ToString)
         dje = CDec(Val(dXsRow.Item("xsje").ToString) + Val(dXsRow.Item("dssl").ToString))
         sInsert = Acctools.ReplaceExp(sInsert, "{bchje}", dje.ToString)
-        sInsert = Acctools.ReplaceExp(sInsert, "{ctime}", SqlText(dXsRow.Item("ctime")))
-        sInsert = Acctools.ReplaceExp(sInsert, "{blr}", SqlText(dXsRow.Item("jqh")))
-        sInsert = Acctools.ReplaceExp(sInsert, "{czy}", SqlText(dXsRow.Item("sky")))
+        sInsert = Acctools.ReplaceExp(sInsert, "{ctime}", GetS.CVT(dXsRow.Item("ctime")))
+        sInsert = Acctools.ReplaceExp(sInsert, "{blr}", GetS.CVT(dXsRow.Item("jqh")))
+        sInsert = Acctools.ReplaceExp(sInsert, "{czy}", GetS.CVT(dXsRow.Item("sky")))
         sInsert = Acctools.ReplaceExp(sInsert, "{cs}", "79")
         sInsert = Acctools.ReplaceExp(sInsert, "{ifdel}", "N")
         sInsert = Acctools.ReplaceExp(sInsert, "{serverdate}", serverDate)
         sInsert = Acctools.ReplaceExp(sInsert, "{servertime}", serverTime)
         sInsert = Acctools.ReplaceExp(sInsert, "{ifdelyy}", "门店IC卡充值")
-        sInsert = Acctools.ReplaceExp(sInsert, "{onlyid}", SqlText(dXsRow.Item("onlyid")))
-        sInsert = Acctools.ReplaceExp(sInsert, "{chgdate}", SqlText(dXsRow.Item("chgdate")))
-        sInsert = Acctools.ReplaceExp(sInsert, "{chgtime}", SqlText(dXsRow.Item("chgtime")))
-        sInsert = Acctools.ReplaceExp(sInsert, "{chgmode}", SqlText(dXsRow.Item("chgmode")))
-        sInsert = Acctools.ReplaceExp(sInsert, "{mid}", SqlText(dXsRow.Item("longmc")))
+        sInsert = Acctools.ReplaceExp(sInsert, "{onlyid}", GetS.CVT(dXsRow.Item("onlyid")))
+        sInsert = Acctools.ReplaceExp(sInsert, "{chgdate}", GetS.CVT(dXsRow.Item("chgdate")))
+        sInsert = Acctools.ReplaceExp(sInsert, "{chgtime}", GetS.CVT(dXsRow.Item("chgtime")))
+        sInsert = Acctools.ReplaceExp(sInsert, "{chgmode}", GetS.CVT(dXsRow.Item("chgmode")))
+        sInsert = Acctools.ReplaceExp(sInsert, "{mid}", GetS.CVT(dXsRow.Item("longmc")))
         sInsert = Acctools.ReplaceExp(sInsert, "{bindingmode}", "XS")
-        sInsert = Acctools.ReplaceExp(sInsert, "{bindingstring}", SqlText(dXsRow.Item("ny")) & ";" & SqlText(dXsRow.Item("onlyid")))
-        dNewRow.Item("sqlcheck") = "select top 1 'Y' from bccard where ny='" & SqlText(dXsRow.Item("ny")) & "' and id='" & SqlText(dXsRow.Item("cd")) & "' and onlyid='" & SqlText(dXsRow.Item("onlyid")) & "'"
+        sInsert = Acctools.ReplaceExp(sInsert, "{bindingstring}", GetS.CVT(dXsRow.Item("ny")) & ";" & GetS.CVT(dXsRow.Item("onlyid")))
+        dNewRow.Item("sqlcheck") = "select top 1 'Y' from bccard where ny='" & GetS.CVT(dXsRow.Item("ny")) & "' and id='" & GetS.CVT(dXsRow.Item("cd")) & "' and onlyid='" & GetS.CVT(dXsRow.Item("onlyid")) & "'"
         dNewRow.Item("SqlHaveRun") = ""  '已经存在执行的语句
         dNewRow.Item("SqlNoHaveRun") = sInsert
 
@@ -1020,8 +1020,8 @@ Public Class GetDataParaInfo
         Dim serverTime As String = Format(Date.Now, "HH:mm:ss")
         sInsert = "insert into skyworktime(ny,ctime,sc,jqh,sky,skymc,chgdate,chgtime,chgmode,onlyid,note,serverdate,servertime) values "
         sInsert += " ('{0}','{1}','{2}','{3}','{4}','{5}','{6}','{7}','{8}','{9}','{10}','{11}','{12}')"
-        sInsert = String.Format(sInsert, SqlText(dXsRow.Item("ny")), SqlText(dXsRow.Item("ctime")), SqlText(dXsRow.Item("sc")), SqlText(dXsRow.Item("jqh")), SqlText(dXsRow.Item("sky")), SqlText(dXsRow.Item("mc")), SqlText(dXsRow.Item("chgdate")), SqlText(dXsRow.Item("chgtime")), "K", SqlText(dXsRow.Item("onlyid")), SqlText(dXsRow.Item("longmc")), serverDate, serverTime)
-        dNewRow.Item("sqlcheck") = "select top 1 'Y' from skyworktime where ny='" & SqlText(dXsRow.Item("ny")) & "' and onlyid='" & SqlText(dXsRow.Item("onlyid")) & "'"
+        sInsert = String.Format(sInsert, GetS.CVT(dXsRow.Item("ny")), GetS.CVT(dXsRow.Item("ctime")), GetS.CVT(dXsRow.Item("sc")), GetS.CVT(dXsRow.Item("jqh")), GetS.CVT(dXsRow.Item("sky")), GetS.CVT(dXsRow.Item("mc")), GetS.CVT(dXsRow.Item("chgdate")), GetS.CVT(dXsRow.Item("chgtime")), "K", GetS.CVT(dXsRow.Item("onlyid")), GetS.CVT(dXsRow.Item("longmc")), serverDate, serverTime)
+        dNewRow.Item("sqlcheck") = "select top 1 'Y' from skyworktime where ny='" & GetS.CVT(dXsRow.Item("ny")) & "' and onlyid='" & GetS.CVT(dXsRow.Item("onlyid")) & "'"
         dNewRow.Item("SqlHaveRun") = ""  '已经存在执行的语句
         dNewRow.Item("SqlNoHaveRun") = sInsert
 
@@ -1032,8 +1032,8 @@ Public Class GetDataParaInfo
 
         sInsert = "insert into xsSkjEnd (xsny,xsonlyid,ctime,ask,askid,jqh,sky,chgdate,chgtime,onlyid,xsny_h) values "
         sInsert += " ('{0}','{1}','{2}','{3}','{4}','{5}','{6}','{7}','{8}','{9}','{10}')"
-        sInsert = String.Format(sInsert, SqlText(dXsRow.Item("ny")), SqlText(dXsRow.Item("onlyid")), SqlText(dXsRow.Item("ctime")), "S", SqlText(dXsRow.Item("sc")), SqlText(dXsRow.Item("jqh")), SqlText(dXsRow.Item("sky")), SqlText(dXsRow.Item("chgdate")), SqlText(dXsRow.Item("chgtime")), SqlText(dXsRow.Item("onlyid")), SqlText(dXsRow.Item("yyy")))
-        dNewRow.Item("sqlcheck") = "select top 1 'Y' from XsSkjEnd where xsny='" & SqlText(dXsRow.Item("ny")) & "' and xsonlyid='" & SqlText(dXsRow.Item("onlyid")) & "'"
+        sInsert = String.Format(sInsert, GetS.CVT(dXsRow.Item("ny")), GetS.CVT(dXsRow.Item("onlyid")), GetS.CVT(dXsRow.Item("ctime")), "S", GetS.CVT(dXsRow.Item("sc")), GetS.CVT(dXsRow.Item("jqh")), GetS.CVT(dXsRow.Item("sky")), GetS.CVT(dXsRow.Item("chgdate")), GetS.CVT(dXsRow.Item("chgtime")), GetS.CVT(dXsRow.Item("onlyid")), GetS.CVT(dXsRow.Item("yyy")))
+        dNewRow.Item("sqlcheck") = "select top 1 'Y' from XsSkjEnd where xsny='" & GetS.CVT(dXsRow.Item("ny")) & "' and xsonlyid='" & GetS.CVT(dXsRow.Item("onlyid")) & "'"
         dNewRow.Item("SqlHaveRun") = ""  '已经存在执行的语句
         dNewRow.Item("SqlNoHaveRun") = sInsert
 
@@ -1107,13 +1107,9 @@ Public Class GetDataParaInfo
     Private Function GetFindWhere(ByVal dRow As DataRow, ByVal sUseList As String, ByVal tableSyncWhere As String) As String
         Dim sms() As String = sUseList.Split(",") : Dim sWhere As String = tableSyncWhere
         For Each dCol As String In sms
-            sWhere = Acctools.ReplaceExp(sWhere, "@" & dCol, SqlText(dRow(dCol)))
+            sWhere = Acctools.ReplaceExp(sWhere, "@" & dCol, GetS.CVT(dRow(dCol)))
         Next
         Return sWhere
-    End Function
-
-    Private Function SqlText(ByVal oValue As Object) As String
-        Return Replace(Convert.ToString(oValue), "'", "''")
     End Function
 
     Private Function CreateCheckAndRunTable() As DataTable
