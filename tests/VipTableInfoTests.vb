@@ -19,6 +19,7 @@ Public Class VipTableInfoTests
         Assert.Contains(",3,'N','无','2026-12-14C00013','" & sToday & "','", sSql)
         Assert.Equal("2026-12-14C00013", oCard.onlyid.value)
         Assert.False(oCard.chgdate.isChanged)
+        Assert.StartsWith("Insert into  BcCard  (no1,ny,sx,id,mc,", oCard.InsertString(oCard.GetOnlyId, "onlyid"))
     End Sub
 
     <Fact>
@@ -28,6 +29,7 @@ Public Class VipTableInfoTests
         Assert.Equal("", oCard.UpdateString("ny,id,cs", "", False, False))
         oCard.syje.value = 80
         Assert.Equal("Update  BcCard  Set syje=80 Where ny = '2026-12-14' And id = 'C0001' And cs = 3", oCard.UpdateString("ny,id,cs", "", False, False))
+        Assert.Equal("Update  BcCard  Set syje=80 Where onlyid = 'X'", oCard.UpdateString("onlyid", "", False, False))
         Assert.Equal("Update  BcCard  Set mc='x' Where id='1'", oCard.UpdateString("mc='x'", "", "", "id='1'", False, False))
     End Sub
 

@@ -126,7 +126,7 @@ Imports System.Reflection
 
             End If
 
-            If UCase(sWhereFieldList).Contains(UCase(o.Name)) Then
+            If CheckInString(UCase(sWhereFieldList), UCase(o.Name), ",") Then
                 sWhere = sWhere & o.Name & " = " & sNewValue & " And "
             End If
 
@@ -166,7 +166,7 @@ Imports System.Reflection
 
     Private Shared Function CheckIU(ByVal sName As String, ByVal sNoInsertList As String) As Boolean
         Dim bCheck As Boolean = True
-        If InStr(UCase(sNoInsertList), UCase(sName)) <> 0 Then bCheck = False
+        If CheckInString(UCase(sNoInsertList), UCase(sName), ",") Then bCheck = False
         Return bCheck
     End Function
 
@@ -247,7 +247,7 @@ Imports System.Reflection
 
 
         For Each o In oList
-            If InStr(UCase(sOnlyidList), UCase(o.Name)) <> 0 Then
+            If CheckInString(UCase(sOnlyidList), UCase(o.Name), ",") Then
                 sSql = sSql & o.Name & "=" & ReturnValue(objInfo, o) & " And "
             End If
         Next
