@@ -1486,6 +1486,7 @@ Public Class GetDataParaInfo
             m = New System.IO.MemoryStream(arrb)
 
             b = New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+            b.Binder = New DataSetBinder
             Dim mSet1 As Object
             mSet1 = b.Deserialize(m)
             Tab = CType(mSet1, DataSet)
@@ -1497,6 +1498,21 @@ Public Class GetDataParaInfo
 
         End Try
     End Function
+
+    ''' <summary>
+    ''' 客户端传来的只能是 DataSet：流中只绑定 DataSet 序列化所带的类型，其余类型一概拒绝
+    ''' </summary>
+    Private Class DataSetBinder
+        Inherits System.Runtime.Serialization.SerializationBinder
+        Private Shared ReadOnly _Types As Type() = {GetType(DataSet), GetType(SerializationFormat), GetType(SchemaSerializationMode), GetType(PropertyCollection), _
+            GetType(Version), GetType(ArrayList), GetType(BitArray), GetType(Hashtable)}
+        Public Overrides Function BindToType(ByVal assemblyName As String, ByVal typeName As String) As Type
+            For Each t As Type In _Types
+                If t.FullName = typeName Then Return t
+            Next
+            Throw New System.Runtime.Serialization.SerializationException("UnZipSDataSet: " & typeName)
+        End Function
+    End Class
 
     Public Function GetZipSDataSet(ByVal dSet As DataSet) As Byte()
         Return DsClass.ZipDataSet(dSet)
